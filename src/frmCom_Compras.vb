@@ -695,11 +695,11 @@ Partial Public Class frmCom_Compras
     Private datFec As Date, datFecImp As Date, datFecCad As Date, datFecPed As Date, datFei As Date, datFeImp As Date,
         datFecCanc As Date, datFecPagRem As Date
     Private decIes As Decimal, decFeImp As Decimal, decSubTot As Decimal, decRetIsr As Decimal, decRetIva As Decimal,
-        decCms As Decimal, decTotIeps As Decimal, decIeps As Decimal, decPorIeps As Decimal, decIvaIeps As Decimal
+        decCms As Decimal, decTotIeps As Decimal, decIeps As Decimal, decIvaIeps As Decimal
     Private strFecg As String, strFeig As String, strfecCancg As String, strFecPagRemg As String
 
     Private strCveIns As String, strDesIns As String,
-        strTip2 As String, strTabIeps As String, strNumRem As String
+        strTip2 As String
     Private strNumOrd As String
 
     Private vecTip() As Decimal

@@ -9,7 +9,6 @@ Partial Public Class frmCom_ManModCom
 
     Private prmDatos As SqlClient.SqlParameter()
 
-    Private strIncFolio As String
 
 #End Region
 

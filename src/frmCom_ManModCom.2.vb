@@ -227,7 +227,7 @@ Partial Public Class frmCom_ManModCom
     ''' <summary>
     ''' The trailing space lets arguments be appended straight after the procedure name.
     ''' </summary>
-    Dim strIncFolio =
+    Dim strIncFolio As String =
                     "EXEC dbo.FolioCnt "
     Dim cmdFolio As New SqlCommand
     Dim bLoad As Boolean = True

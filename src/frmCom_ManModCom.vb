@@ -363,7 +363,6 @@ Partial Public Class frmCom_ManModCom
     Private strNivInf As String
 
     'Para cargar el folio de las facturas
-    Private strIncFolio As String
     Private strFolio As String
     ''' <summary>
     ''' Integer overflow is checked by default in VB.NET. A folio that passes 2,147,483,647 throws

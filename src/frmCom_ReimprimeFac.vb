@@ -176,12 +176,6 @@ Partial Public Class frmCom_ReimprimeFac
     Dim strClave As String
     Dim strClaveIns As String
     ''' <summary>
-    ''' ctrlSel is Nothing until ReDim gives it a size; indexing it earlier throws a
-    ''' NullReferenceException.
-    ''' </summary>
-    Dim intMax As Integer
-    Dim strMax As String
-    ''' <summary>
     ''' Decimal fields start at 0, so totals add up correctly only if they are reset before each new
     ''' invoice is summed.
     ''' </summary>
