@@ -1,5 +1,3 @@
-Imports System.IO
-
 ''' <summary>
 ''' Carga el logo del cliente (modLogoChico, que prepara el menú principal) para exhibirlo en una forma.
 ''' </summary>

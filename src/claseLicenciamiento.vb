@@ -1,5 +1,3 @@
-Imports System.IO
-
 ''' <summary>
 ''' Lee de la licencia (modPathLics\SS&lt;licencia&gt;.key, cifrada con EncDecMD5) el servidor SQL, su
 ''' clave y el tipo de acceso. Si la licencia no se puede leer, modSvrSql queda vacío y el menú

@@ -1,5 +1,3 @@
-Imports System.Data.SqlClient
-
 ''' <summary>
 ''' Escribe un renglón de la bitácora de seguridad (SegBitacora, en BDSeg) con el usuario, el tipo
 ''' de movimiento y la actividad que le deja Module1.Registra_seguridad.

@@ -1,5 +1,3 @@
-Imports System.Data.SqlClient
-
 ''' <summary>
 ''' Acceso al sistema: la clave y la contraseña del usuario se validan contra SegUsuarios de BDSeg.
 ''' Al aceptar deja el usuario en modClaveUsuarioAcceso, modNombreUsuarioAcceso, modClaveUsuario y

@@ -251,7 +251,7 @@ Partial Public Class frmCom_MenuPrincipal
             modCodigo = Mid(strLinea, 87, 8).Trim
             objStreamReader.Close()
         Catch ex As Exception
-            objStreamReader.Close()
+            If objStreamReader IsNot Nothing Then objStreamReader.Close()
             MessageBox.Show(ex.Message.ToString & Chr(13) & "Licencia temporal.", "Acceso no autorizado...", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub

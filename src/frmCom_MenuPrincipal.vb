@@ -10,6 +10,83 @@ Partial Public Class frmCom_MenuPrincipal
     ''' it.
     ''' </summary>
     Dim frmMsgConecSql As frmCom_MsgConectSql
+
+    Public Sub New()
+        InitializeComponent()
+        cnnBDSEG = New SqlConnection : cnnBDOpe = New SqlConnection : cnnBDPdv = New SqlConnection
+        cnnBDDot = New SqlConnection : cnnBDCxp = New SqlConnection : cnnBDCnt = New SqlConnection
+        cnnBDAut = New SqlConnection
+        dapOpe = New SqlDataAdapter : dapCnt = New SqlDataAdapter : dapPdv = New SqlDataAdapter
+        dapParametros = New SqlDataAdapter : dapVersion = New SqlDataAdapter : dapBco = New SqlDataAdapter
+        dapLic = New SqlDataAdapter
+        cmdDatos = New SqlCommand : cmdOpe = New SqlCommand : cmdCnt = New SqlCommand : cmdPdv = New SqlCommand
+        cmdVersion = New SqlCommand : cmdLic = New SqlCommand : cmdParametros = New SqlCommand
+        claLic = New claseLicenciamiento : claLicMacAdr = New claseMacAdr : claLicMacAdrVista = New claseMacAdrVista
+        claManUsu = New claseManualUsuario : claExhibeLogo = New claseExhibeLogo
+        mVecCnx = "00000"
+    End Sub
+
+    Private Sub frmCom_MenuPrincipal_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Licencia: sin servidor autorizado Define_conexion avisa y cierra la forma.
+        Leer_LicenciaTemporal()
+        Leer_Licencia_SSkey()
+        Define_conexion()
+        If modSvrSql = vbNullString Then Exit Sub
+
+        ' Usuario
+        Verifica_Usr()
+        If intUsr = 0 Then
+            frmAcceso = New frmCom_Acceso
+            frmAcceso.ShowDialog()
+            If Not modAccesoAutorizado Then
+                Me.Close()
+                Exit Sub
+            End If
+            Actualiza_Usr()
+        End If
+        strUsuarioSistema = modClaveUsuarioAcceso
+        intMaxOpc = 100
+        Leer_Opciones()
+        Autoriza_Opciones()
+
+        ' Año de operación
+        strClaveAnos = modSistema
+        Leer_VectorAnos()
+        frmAnoOperacion = New frmCom_AnoOperacion
+        frmAnoOperacion.ShowDialog()
+
+        ' Parámetros
+        strClave = "0001"
+        Leer_Parametros()
+        Nombre_Mes()
+        Calcular_UltDia()
+        lblNomMes.Text = modNomMes
+
+        ' Otras bases de datos
+        modstrBDPdv = "BDPdv"
+        modstrcnnBDPdv = "Data Source=" & modSvrSql & ";User ID=sa;Password=" & modPswSql & ";Initial Catalog=" & modstrBDPdv & ";POOLING=FALSE"
+        Leer_Instancias()
+        modstrBDCnt = "BDCnt_" & strLicCnt & "_" & modAno
+        modstrcnnBDCnt = "Data Source=" & If(strSvrCnt = "", modSvrSql, strSvrCnt) & ";User ID=sa;Password=" & modPswSql & ";Initial Catalog=" & modstrBDCnt & ";POOLING=FALSE"
+        modstrBDCxp = "BDCxp_" & strLicCxp & "_" & modAno
+        modstrcnnBDCxp = "Data Source=" & If(strSvrCxp = "", modSvrSql, strSvrCxp) & ";User ID=sa;Password=" & modPswSql & ";Initial Catalog=" & modstrBDCxp & ";POOLING=FALSE"
+        modstrBDDot = "BDDot"
+        modstrcnnBDDot = "Data Source=" & modSvrSql & ";User ID=sa;Password=" & modPswSql & ";Initial Catalog=" & modstrBDDot & ";POOLING=FALSE"
+        strClaveCnt = "0001"
+        Conexion_a_Contabilidad()
+        Conexion_a_Cxp()
+        Conexion_a_Dot()
+
+        ' Barra de estado y logo
+        sbaPrincipal.Panels(0).Text = modClaveLicencia
+        sbaPrincipal.Panels(1).Text = modNombreEmpresa
+        sbaPrincipal.Panels(2).Text = modClaveUsuarioAcceso
+        sbaPrincipal.Panels(3).Text = modNombreUsuarioAcceso
+        sbaPrincipal.Panels(6).Text = modLicPc
+        intIr = 1 : intJr = 1 : intSegundos = 30
+        Timer2.Enabled = True
+    End Sub
+
     Dim claExhibeLogo As claseExhibeLogo
     Dim claLicMacAdr As claseMacAdr
 

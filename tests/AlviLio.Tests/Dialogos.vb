@@ -1,0 +1,48 @@
+Imports System.Reflection
+
+''' <summary>
+''' Cierra los diálogos modales (MessageBox y formas abiertas con ShowDialog) que aparecen mientras
+''' corre una acción de prueba, para que ninguna prueba espere a un usuario. Guarda el texto de
+''' cada mensaje; a cada forma modal se le puede dar un manejador que la llene antes de cerrarla.
+''' </summary>
+Public Class Dialogos
+
+    Public ReadOnly Mensajes As New List(Of String)
+    Private ReadOnly manejadores As New Dictionary(Of Type, Action(Of Form))
+    Private ReadOnly atendidas As New HashSet(Of Form)
+    ''' <summary>Respuesta que se da a un MessageBox (Yes para las preguntas de confirmación).</summary>
+    Public Respuesta As DialogResult = DialogResult.Yes
+
+    Public Function Al(Of T As Form)(manejador As Action(Of T)) As Dialogos
+        manejadores(GetType(T)) = Sub(f) manejador(CType(f, T))
+        Return Me
+    End Function
+
+    Public Sub Ejecutar(accion As Action)
+        Using reloj As New Timer With {.Interval = 30}
+            AddHandler reloj.Tick, Sub() Atender()
+            reloj.Start()
+            accion()
+        End Using
+    End Sub
+
+    Private Sub Atender()
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If Not f.Modal OrElse Not f.Visible OrElse atendidas.Contains(f) Then Continue For
+            atendidas.Add(f)
+            If f.GetType.Name = "MessageBoxForm" Then
+                Dim campo = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                Mensajes.Add(f.Text & ": " & If(campo Is Nothing, "", CStr(campo.GetValue(f))))
+                f.DialogResult = Respuesta
+            ElseIf manejadores.ContainsKey(f.GetType) Then
+                manejadores(f.GetType)(f)
+                If f.Visible Then f.Close()
+            Else
+                Mensajes.Add(f.GetType.Name)
+                f.Close()
+            End If
+            Exit For
+        Next
+    End Sub
+
+End Class
