@@ -1,0 +1,107 @@
+Imports System.Net
+Imports System.Net.Sockets
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Arranca una sola vez el sustituto de SQL Server (stubs/SqlServer) en un puerto libre con una carpeta
+''' de datos nueva y deja en Module1 la conexión que arman Define_conexion y la carga del menú detrás de
+''' la licencia. Reiniciar devuelve las bases a como las crean los scripts de src/BD.
+''' </summary>
+Public Module Servidor
+
+    Public ReadOnly Raiz As String = BuscarRaiz()
+    Public Puerto As Integer
+    Private proceso As Process
+    Private datos, plantillas As String
+    Private ReadOnly Catalogos() As String = {"BDSeg", "BDOpe", "BDPdv", "BDDot", "BDCnt_000999_2024", "BDCxp_000999_2024"}
+
+    Private Function BuscarRaiz() As String
+        Dim dir = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        While Not Directory.Exists(Path.Combine(dir.FullName, "stubs", "SqlServer"))
+            dir = dir.Parent
+        End While
+        Return dir.FullName
+    End Function
+
+    Private Sub Iniciar()
+        Dim libre As New TcpListener(IPAddress.Loopback, 0)
+        libre.Start() : Puerto = CType(libre.LocalEndpoint, IPEndPoint).Port : libre.Stop()
+        Dim temp = Path.Combine(Path.GetTempPath(), "alvilio-" & Guid.NewGuid.ToString("N"))
+        datos = Path.Combine(temp, "datos") : plantillas = Path.Combine(temp, "plantillas")
+        Directory.CreateDirectory(datos) : Directory.CreateDirectory(plantillas)
+        Dim dll = Directory.GetFiles(Path.Combine(Raiz, "stubs", "SqlServer", "bin"), "SqlServer.dll", SearchOption.AllDirectories).
+            OrderByDescending(Function(f) File.GetLastWriteTime(f)).First()
+        Dim inicio As New ProcessStartInfo("dotnet", """" & dll & """ " & Puerto & " """ & datos & """ """ & Path.Combine(Raiz, "src", "BD") & """") With {
+            .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
+        proceso = Process.Start(inicio)
+        AddHandler proceso.ErrorDataReceived, Sub(s, e) Return
+        proceso.BeginErrorReadLine()
+        While Not proceso.StandardOutput.ReadLine().StartsWith("listening")
+        End While
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() If Not proceso.HasExited Then proceso.Kill()
+        Conectar()
+        For Each bd In Catalogos
+            Using cnn As New SqlConnection(Cadena(bd))
+                cnn.Open()
+            End Using
+        Next
+        For Each f In Directory.GetFiles(datos, "*.db")
+            File.Copy(f, Path.Combine(plantillas, Path.GetFileName(f)))
+        Next
+    End Sub
+
+    Public Function Cadena(bd As String) As String
+        Return "Data Source=" & modSvrSql & ";User ID=sa;Password=" & modPswSql & ";Initial Catalog=" & bd & ";POOLING=FALSE"
+    End Function
+
+    ''' <summary>Las cadenas de conexión y el usuario, como quedan después del acceso y el año 2024.</summary>
+    Public Sub Conectar()
+        If proceso Is Nothing Then Iniciar()
+        modSvrSql = "127.0.0.1," & Puerto : modPswSql = "prueba"
+        modClaveLicencia = "000999" : modAno = "2024" : modMesOpe = "01"
+        modClaveUsuarioAcceso = "0001" : modNombreUsuarioAcceso = "PRUEBA"
+        modClaveUsuario = modClaveUsuarioAcceso : modNombreUsuario = modNombreUsuarioAcceso
+        modstrBDSEG = "BDSeg" : modstrCnnBDSEG = Cadena(modstrBDSEG)
+        modstrBDOpe = "BDOpe" : modstrcnnBDOpe = Cadena(modstrBDOpe)
+        modstrBDPdv = "BDPdv" : modstrcnnBDPdv = Cadena(modstrBDPdv)
+        modstrBDDot = "BDDot" : modstrcnnBDDot = Cadena(modstrBDDot)
+        modstrBDCnt = "BDCnt_000999_2024" : modstrcnnBDCnt = Cadena(modstrBDCnt)
+        modstrBDCxp = "BDCxp_000999_2024" : modstrcnnBDCxp = Cadena(modstrBDCxp)
+    End Sub
+
+    ''' <summary>Bases nuevas, como las crean los scripts, y la conexión de Conectar.</summary>
+    Public Sub Reiniciar()
+        Conectar()
+        For Each f In Directory.GetFiles(datos)
+            File.Delete(f)
+        Next
+        For Each f In Directory.GetFiles(plantillas)
+            File.Copy(f, Path.Combine(datos, Path.GetFileName(f)))
+        Next
+    End Sub
+
+    Public Function Ejecutar(bd As String, sql As String, ParamArray valores() As Object) As Integer
+        Using cnn As New SqlConnection(Cadena(bd)), cmd As New SqlCommand(sql, cnn)
+            For i = 0 To valores.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, valores(i))
+            Next
+            cnn.Open()
+            Return cmd.ExecuteNonQuery()
+        End Using
+    End Function
+
+    Public Function Leer(bd As String, sql As String, ParamArray valores() As Object) As DataTable
+        Using cnn As New SqlConnection(Cadena(bd)), cmd As New SqlCommand(sql, cnn)
+            For i = 0 To valores.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, valores(i))
+            Next
+            Dim tabla As New DataTable
+            Using dap As New SqlDataAdapter(cmd)
+                dap.Fill(tabla)
+            End Using
+            Return tabla
+        End Using
+    End Function
+
+End Module
