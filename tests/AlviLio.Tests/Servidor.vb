@@ -105,3 +105,10 @@ Public Module Servidor
     End Function
 
 End Module
+
+''' <summary>Llama por reflexión a un método privado de una forma, como lo haría su propio código.</summary>
+Public Module Privado
+    Public Function Llamar(objeto As Object, metodo As String, ParamArray args() As Object) As Object
+        Return objeto.GetType.GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).Invoke(objeto, args)
+    End Function
+End Module
