@@ -98,7 +98,8 @@ Public Class frmCom_ConsultarFolFis
         Dim drXml As DataRow
 
         Try
-            xmlDoc.Load(strArch)
+            ' Por bytes: Load(String) toma el nombre como URI y pierde la carpeta "\\servidor\c\..." (modo 1) bajo Mono.
+            xmlDoc.Load(New MemoryStream(File.ReadAllBytes(strArch)))
             xmlCom = xmlDoc.DocumentElement
             If xmlCom Is Nothing OrElse xmlCom.LocalName <> "Comprobante" Then Exit Sub
             For Each xmlNodo As System.Xml.XmlElement In xmlCom.GetElementsByTagName("*")
