@@ -719,7 +719,7 @@ Partial Public Class frmCom_ConsultarCompras
         grdCdx.DataSource = davCdx
         ' The count shown is of rows that pass the current filter.
         lblNumFac.Text = davCdx.Count.ToString
-        If grdCdx.CurrentRowIndex = -1 Then
+        If grdCdx.CurrentRowIndex = -1 Or davCdx.Count = 0 Then
             Exit Sub
         End If
         ' The first row is selected only when the filtered grid is not empty.

@@ -102,9 +102,10 @@ Partial Public Class frmCom_ConsultarCompras
         End Select
 
         strTip = "C"
-        ' This version matches only names that start with the text. It compares aFec against
-        ' yyyyMMdd strings, while Ejecuta_Filtro uses the short date format.
-        strFilNombre = "(aNom LIKE " & PreparaStr(txtNombre.Text & "*") & ")"
+        ' This version is SQL for vwDoc: LIKE takes % (not *) and, like the grid filter, matches the
+        ' name anywhere. It compares aFec against yyyyMMdd strings, while Ejecuta_Filtro uses the
+        ' short date format.
+        strFilNombre = "(aNom LIKE " & PreparaStr("%" & txtNombre.Text & "%") & ")"
         strFilTip = "(aTip = " & PreparaStr(strTip) & ")"
         strFilCc = "(aCc = " & PreparaStr(strCc) & ")"
         strFecha1 = Format(dtpFechaIni.Value.Date, "yyyyMMdd")

@@ -828,8 +828,6 @@ Siguiente2:
 
             For intI = 0 To davCdx2.Count - 1
 
-                grdCdx2.CurrentRowIndex = intI
-
                 PBar1.PerformStep()
 
                 Try

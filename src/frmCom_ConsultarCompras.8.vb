@@ -11,6 +11,7 @@ Partial Public Class frmCom_ConsultarCompras
     Private Sub ImprimirToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImprimirToolStripButton.Click
 
         Dim bolb1 As Boolean
+        Dim objS As Object
 
         bolb1 = True
         Cursor.Current = Cursors.WaitCursor
@@ -58,7 +59,7 @@ Partial Public Class frmCom_ConsultarCompras
         ' Only reports outside this list add the type combo's text, and not when index 5 is
         ' selected.
         Select Case modRep
-            Case 10, 11, 12, 13, 14, 20, 21, 22, 23
+            Case 10, 11, 12, 13, 14, 20, 21, 22, 23, 38
             Case Else
                 If cmbTip.SelectedIndex <> 5 Then
                     modFiltros = modFiltros & "  -  " & cmbTip.Text
@@ -810,11 +811,8 @@ Partial Public Class frmCom_ConsultarCompras
 
 
                     If txtAlo.Text = "" Then
-                        strCdxIns = "EXEC sp_ComFacRes " & _
-                            PreparaStr(strFec1) & ", " & _
-                            PreparaStr(strFec2) & ", " & _
-                            PreparaStr(strTip1) & ", " & _
-                            PreparaStr(strTip2)
+                        ' Un renglón por factura (sp_ComFacRes agrupa por fecha); tipo y periodo se filtran en la vista.
+                        strCdxIns = "SELECT aFac, aFec, aNum, aNom, aIns, aSub, aIva, aIes, aSub + aIva AS aTot, aTip FROM vwFacR ORDER BY aFac"
                     Else
                         ' Same argument order as sp_ComFecResAlm: the warehouse comes third,
                         ' before strTip1 and strTip2.
@@ -827,6 +825,9 @@ Partial Public Class frmCom_ConsultarCompras
                     End If
 
                     Leer_Cdx()
+                    If txtAlo.Text = "" Then davCdxIns.RowFilter = "aTip = 'C' AND aFec >= " & PreparaStr(dtpFechaIni.Value.ToShortDateString) & " AND aFec <= " & PreparaStr(dtpFechaFin.Value.ToShortDateString)
+                    ' sp_ComFacResAlm no trae la columna del ieps.
+                    If Not datCdxIns.Columns.Contains("aIes") Then datCdxIns.Columns.Add("aIes", GetType(Decimal))
                     cnnBDSum.ConnectionString = modstrcnnBDOpe
                     cnnBDSum.Open()
 
@@ -850,8 +851,7 @@ Partial Public Class frmCom_ConsultarCompras
 
                         strFilFecha = "(aFec >= " & PreparaStr(strFecha1) & " AND aFec <= " & PreparaStr(strFecha2) & ")"
 
-                        Select Case txtAlo.Text
-                            Case ""
+                                ' Con o sin almacén, iva e ieps son los de la factura.
                                 strSum = "SELECT SUM(aIva) FROM vwDoc WHERE aFac = " & PreparaStr(strFac) & _
                                   " AND aTip = " & PreparaStr("C") & " AND " & strFilFecha
                                 cmdSum = New SqlCommand(strSum, cnnBDSum)
@@ -885,18 +885,6 @@ Partial Public Class frmCom_ConsultarCompras
                                 Catch exc As Exception
                                     decIeps = 0
                                 End Try
-                            Case Else
-
-                                ' With a warehouse, IVA is taken from the procedure's row instead
-                                ' of being queried.
-                                Try
-                                    decIva = CType(davCdxIns(intI).Item("aIva"), Decimal)
-                                Catch exc As Exception
-                                    decIva = 0
-                                End Try
-
-
-                        End Select
 
                         decTot = decSub + decIva + decIeps
 
@@ -1055,7 +1043,7 @@ Partial Public Class frmCom_ConsultarCompras
                     Leer_Cdx()
                     ' Compute works on the table, so any RowFilter on davCdxIns is ignored. The
                     ' total covers every returned row.
-                    modDecTot = datCdxIns.Compute("SUM(aTot)", "")
+                    modDecTot = If(datCdxIns.Rows.Count = 0, 0, datCdxIns.Compute("SUM(aTot)", ""))
 
                     modDataView = davCdxIns
                 Else
@@ -1131,7 +1119,7 @@ Partial Public Class frmCom_ConsultarCompras
 
 
                         'Iva de los Movimientos
-                        strSum = "SELECT SUM(aIva) AS aIva FROM vwMov WHERE  aGpo = " & PreparaStr(strGpo) & " AND (" & strFilFecha & ")"
+                        strSum = "SELECT SUM(aIva) AS aIva FROM vwMov WHERE  aGpo = " & PreparaStr(strGpo) & " AND aTip = " & PreparaStr("C") & " AND (" & strFilFecha & ")"
 
                         dapSum.SelectCommand = New SqlCommand(strSum, cnnBDSum)
                         dasSum = New DataSet
@@ -1232,6 +1220,7 @@ Partial Public Class frmCom_ConsultarCompras
 
                     Verifica_ExhibirEmpaque2()
 
+                    modDecTot = decSubTot
                     modDataView = davCdxIns2
 
                 End If
@@ -1272,7 +1261,7 @@ Partial Public Class frmCom_ConsultarCompras
 
                         Leer_Cdx()
                         ' Compute works on the table, so any RowFilter on davCdxIns is ignored.
-                        modDecTot = datCdxIns.Compute("SUM(aTot)", "")
+                        modDecTot = If(datCdxIns.Rows.Count = 0, 0, datCdxIns.Compute("SUM(aTot)", ""))
 
                         modDataView = davCdxIns
                         mRep = 0
@@ -1431,7 +1420,7 @@ Partial Public Class frmCom_ConsultarCompras
 
                 Leer_Cdx()
                 ' Compute works on the table, so the total covers every returned row.
-                modDecTot = datCdxIns.Compute("SUM(aTot)", "")
+                modDecTot = If(datCdxIns.Rows.Count = 0, 0, datCdxIns.Compute("SUM(aTot)", ""))
 
                 modDataView = davCdxIns
 
