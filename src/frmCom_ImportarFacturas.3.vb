@@ -488,4 +488,346 @@ Partial Public Class frmCom_ImportarFacturas
         Me.txtNombre.Focus()
     End Sub
 
+
+#Region "Consulta de las facturas a importar"
+
+    Dim bLoad As Boolean = True   ' InitializeComponent cambia los filtros antes de la carga
+    Dim strClave As String
+    Dim strFiltro As String
+    Dim dasDoc As DataSet
+    Dim cnnBDOpeCdxIns As SqlConnection
+    Dim decTotSub, decTotIeps, decTotRetIsr, decTotRetIva As Decimal
+    Dim claImpTxt As New claseImporteAtexto
+
+    Private Sub frmCom_ImportarFacturas_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Selecciona la instancia (base de datos de origen) de las facturas a importar.
+        ' Sin instancia se toma la base de datos de la empresa, como frmCom_Instancia en blanco.
+        mInsert = 0
+        Dim frmIns As New frmCom_Instancia
+        frmIns.ShowDialog()
+        frmIns.Dispose()
+        If modstrcnnBDOpe2 = "" Then modstrcnnBDOpe2 = modstrcnnBDOpe
+
+        bLoad = True
+        Inicializar_Campos()
+        bLoad = False
+        Exhibe_Docs()
+        Procesa_grid()
+        Exhibe_Factura()
+        cmbTipo.Enabled = False
+
+        Dim oResizeForm As New claseResizeForm
+        oResizeForm.ResizeForm(Me, mWidht, mHeight)
+        mGrd = Me.grdDoc
+        oResizeForm.ResizeGrid()
+        mGrd = Me.grdCdx
+        oResizeForm.ResizeGrid()
+        Me.CenterToScreen()
+
+        Dim oLogoSierra As New claseLogoSierra
+        oLogoSierra.clase_ExhibeLogo()
+        Try
+            Me.PicLogo.Image = oLogoSierra.clase_picLogo1c
+            Me.Icon = oLogoSierra.clase_icon
+        Catch ex As Exception
+        End Try
+        txtNombre.Focus()
+    End Sub
+
+    Private Sub Filtro_Changed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtNombre.TextChanged, txtFactura.TextChanged, cmbTipo.SelectedIndexChanged, dtpFechaIni.ValueChanged, dtpFechaFin.ValueChanged
+        ' Los filtros se aplican sólo después de la carga
+        If bLoad = False Then
+            Procesa_grid()
+        End If
+    End Sub
+
+    Private Sub grdDoc_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdDoc.Click
+        If grdDoc.CurrentRowIndex = -1 Then Exit Sub
+        Exhibe_Factura()
+        grdDoc.Select(grdDoc.CurrentRowIndex)
+    End Sub
+
+    Private Sub grdDoc_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdDoc.DoubleClick
+        ' Regresa la clave de la factura en modClave y cierra
+        If grdDoc.CurrentRowIndex = -1 Then Exit Sub
+        modClave = davDoc.Item(grdDoc.CurrentRowIndex)("aCve").ToString.Trim()
+        Me.Close()
+    End Sub
+
+    Private Sub grdCdx_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdCdx.Click, grdCdx.DoubleClick
+        If grdCdx.CurrentRowIndex = -1 Then Exit Sub
+        grdCdx.Select(grdCdx.CurrentRowIndex)
+    End Sub
+
+    Private Sub Exhibe_Moneda() Handles radP.CheckedChanged, radD.CheckedChanged
+        ' Pesos en azul, dólares en verde
+        Dim colMon As Color = IIf(radP.Checked, Color.Blue, Color.Green)
+        lblMon.Text = IIf(radP.Checked, "Pesos", "Dólares")
+        lblMon.ForeColor = colMon
+        lblImporteTexto.ForeColor = colMon
+        grdCdx.CaptionText = "Factura  en  " & lblMon.Text
+        grdCdx.CaptionBackColor = colMon
+    End Sub
+
+    Private Sub Inicializar_Campos()
+        ' Limpia la factura y pone el periodo de la primera a la última compra de la base de origen
+        mdecIeps = 0
+        mIdOrdCom = ""
+        cmbEti.SelectedIndex = 0
+        For Each lbl As Label In New Label() {txtAlm, lblAlm, txtTabIva, lblIva, txtTca, txtPed, txtAdu, txtFac, txtPrv, lblPrv, _
+                                             lblDom, lblCiu, lblPorIva, lblSub, txtIva, lblTot, lblReg, dtpFec, dtpFei, lblPol, lblImporteTexto}
+            lbl.Text = ""
+        Next
+        Exhibe_Moneda()
+        Dim datFecha1 As Date = Today, datFecha2 As Date = Today
+        cnnBDOpeDoc = New SqlConnection
+        Try
+            cnnBDOpeDoc.ConnectionString = modstrcnnBDOpe2
+            cnnBDOpeDoc.Open()
+            cmdDoc = New SqlCommand("SELECT MIN(OpeDoc_Fec), MAX(OpeDoc_Fec) FROM OpeDoc", cnnBDOpeDoc)
+            darDoc = cmdDoc.ExecuteReader
+            If darDoc.Read AndAlso Not darDoc.IsDBNull(0) Then
+                datFecha1 = darDoc.GetDateTime(0).Date
+                datFecha2 = darDoc.GetDateTime(1).Date
+            End If
+            darDoc.Close()
+        Catch ex As Exception
+        Finally
+            cnnBDOpeDoc.Close()
+            cnnBDOpeDoc.Dispose()
+        End Try
+        dtpFechaIni.Value = datFecha1
+        dtpFechaFin.Value = datFecha2
+        cmbTipo.SelectedIndex = 0
+    End Sub
+
+    Private Sub Exhibe_Docs()
+        ' Exhibe en el grid las compras de la base de datos de origen
+        cnnBDOpeDoc = New SqlConnection
+        Try
+            cnnBDOpeDoc.ConnectionString = modstrcnnBDOpe2
+            strDoc = "SELECT OpeDoc.OpeDoc_Cve AS aCve, OpeDoc.OpeDoc_Tip AS aTip, OpeDoc.OpeDoc_Num AS aNum, OpeDoc.OpeDoc_Fac AS aFac, " & _
+                     "OpeDoc.OpeDoc_Nom AS aNom, OpeDoc.OpeDoc_Alo AS aAlo, OpeAlm.OpeAlm_Desc AS aNalm, OpeDoc.OpeDoc_Fec AS aFec, " & _
+                     "OpeDoc.OpeDoc_Tca AS aTca, OpeDoc.OpeDoc_Ies AS aIep, OpeDoc.OpeDoc_Piv AS aPiv, OpeDoc.OpeDoc_Iva AS aIva, " & _
+                     "OpeDoc.OpeDoc_Mon AS aMon, OpeDoc.OpeDoc_Ped AS aPed, OpeDoc.OpeDoc_Fei AS aFei, OpeDoc.OpeDoc_Adu AS aAdu, " & _
+                     "OpeDoc.OpeDoc_Tiv AS aTiv, OpeDoc.OpeDoc_Pol AS aPol, OpeDoc.OpeDoc_Cc AS aCc, OpeDoc.OpeDoc_RetIsr AS aRetIsr, " & _
+                     "OpeDoc.OpeDoc_RetIva AS aRetIva, OpeDoc.OpeDoc_TipFac AS aTipFac, OpePrv.OpePrv_Dom AS aDom, " & _
+                     "OpeCiu.OpeCiu_Ciu AS aCiu, OpeCiu.OpeCiu_Edo AS aEdo, 0.00 AS aSub, 0.00 AS aTot " & _
+                     "FROM OpeDoc INNER JOIN OpeAlm ON OpeDoc.OpeDoc_Alo = OpeAlm.OpeAlm_Clave " & _
+                     "LEFT OUTER JOIN OpePrv ON OpeDoc.OpeDoc_Num = OpePrv.OpePrv_Cve " & _
+                     "LEFT OUTER JOIN OpeCiu ON OpePrv.OpePrv_Ciu = OpeCiu.OpeCiu_Cve " & _
+                     "WHERE OpeDoc.OpeDoc_Tip = @Tip"
+            dapDoc = New SqlDataAdapter(strDoc, cnnBDOpeDoc)
+            dapDoc.SelectCommand.Parameters.AddWithValue("@Tip", "C")
+            dasDoc = New DataSet
+            dapDoc.Fill(dasDoc, "tabDoc")
+            davDoc = dasDoc.Tables("tabDoc").DefaultView
+            davDoc.Sort = "aFec, aNum, aFac"
+            grdDoc.DataSource = davDoc
+            lblNumFac.Text = davDoc.Count.ToString
+        Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            cnnBDOpeDoc.Close()
+            cnnBDOpeDoc.Dispose()
+        End Try
+    End Sub
+
+    Private Sub Procesa_grid()
+        ' Filtra por nombre, factura y periodo, y asigna el datasource
+        Dim ciInv As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
+        strFiltro = "(aFac LIKE '" & Replace(txtFactura.Text.Trim, "'", "''") & "*')" _
+            & " AND (aFec >= #" & dtpFechaIni.Value.Date.ToString("MM/dd/yyyy", ciInv) & "#" _
+            & " AND aFec < #" & dtpFechaFin.Value.Date.AddDays(1).ToString("MM/dd/yyyy", ciInv) & "#)"
+        If txtNombre.Text <> "" Then
+            strFiltro = "(aNom LIKE '*" & Replace(txtNombre.Text, "'", "''") & "*') AND " & strFiltro
+        End If
+        davDoc.RowFilter = strFiltro
+        modStrFiltro = strFiltro
+        lblNumFac.Text = davDoc.Count.ToString
+        grdDoc.DataSource = davDoc
+    End Sub
+
+    Private Sub Carga_Subtotal()
+        ' Carga subtotal (suma de aExt) y total (+ iva + ieps) de cada documento
+        If davDoc.Count <= 0 Then Exit Sub
+        PBar1.Minimum = 0
+        PBar1.Maximum = dasDoc.Tables("tabDoc").Rows.Count
+        PBar1.Value = 0
+        PBar1.Step = 1
+        PBar1.Visible = True
+        cnnBDOpeCdxIns = New SqlConnection
+        Try
+            cnnBDOpeCdxIns.ConnectionString = modstrcnnBDOpe2
+            cnnBDOpeCdxIns.Open()
+            Dim cmdSum As New SqlCommand("SELECT SUM(aExt) FROM vwMov WHERE aCve = @Cve", cnnBDOpeCdxIns)
+            cmdSum.Parameters.AddWithValue("@Cve", "")
+            For Each dr As DataRow In dasDoc.Tables("tabDoc").Rows
+                PBar1.PerformStep()
+                cmdSum.Parameters("@Cve").Value = dr("aCve")
+                Dim objValor As Object = cmdSum.ExecuteScalar
+                dr("aSub") = If(IsDBNull(objValor), 0D, CDec(objValor))
+                dr("aTot") = dr("aSub") + If(IsDBNull(dr("aIva")), 0D, dr("aIva")) + If(IsDBNull(dr("aIep")), 0D, dr("aIep"))
+            Next
+        Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
+        Finally
+            cnnBDOpeCdxIns.Close()
+            cnnBDOpeCdxIns.Dispose()
+            PBar1.Visible = False
+        End Try
+    End Sub
+
+    Private Sub Exhibe_Factura()
+        ' Exhibe encabezado, renglones, totales e importe con letra de la factura seleccionada
+        Dim drvDoc As DataRowView
+        Dim Valor = Function(strCol As String) If(IsDBNull(drvDoc(strCol)), 0D, CDec(drvDoc(strCol)))
+        Dim Texto = Function(strCol As String) drvDoc(strCol).ToString.Trim
+        cnnBDOpeCdxIns = New SqlConnection
+        Try
+            drvDoc = davDoc.Item(grdDoc.CurrentRowIndex)
+            strClave = Texto("aCve")
+            cmbTip.Text = IIf(Texto("aTip") = "C", "Compra", "Entrada")
+            txtPrv.Text = Texto("aNum")
+            lblPrv.Text = Texto("aNom")
+            lblDom.Text = Texto("aDom")
+            lblCiu.Text = Texto("aCiu") & ", " & Texto("aEdo")
+            modCiu = lblCiu.Text
+            txtFac.Text = Texto("aFac")
+            txtAlm.Text = Texto("aAlo")
+            lblAlm.Text = Texto("aNalm")
+            dtpFec.Text = CDate(drvDoc("aFec")).ToShortDateString
+            decTca = Valor("aTca")
+            If decTca < 1 Then decTca = 1
+            txtTca.Text = Format(decTca, "###0.00000")
+            lblIva.Text = Format(Valor("aPiv"), "###0.0000")
+            lblPorIva.Text = Format(Valor("aPiv"), "###0.00")
+            fraMon.Enabled = True
+            If Texto("aMon") = "" Or Texto("aMon") = "0" Then radP.Checked = True Else radD.Checked = True
+            fraMon.Enabled = False
+            decTotIeps = Valor("aIep")
+            mdecIeps = decTotIeps
+            decTotIva = Valor("aIva")
+            If radD.Checked Then decTotIva = decTotIva / decTca
+            txtPed.Text = Texto("aPed")
+            dtpFei.Text = If(IsDBNull(drvDoc("aFei")), Today, CDate(drvDoc("aFei"))).ToShortDateString
+            dtpFecCad.Text = dtpFei.Text
+            txtAdu.Text = Texto("aAdu")
+            txtTabIva.Text = Texto("aTiv")
+            lblPol.Text = Texto("aPol")
+            modClavePol = lblPol.Text
+            modCc = IIf(Texto("aCc") = "", "0", Texto("aCc"))
+            decTotRetIsr = Valor("aRetIsr")
+            decTotRetIva = Valor("aRetIva")
+            Try
+                cmbTipoFac.SelectedIndex = CInt(Texto("aTipFac"))
+            Catch ex As Exception
+                cmbTipoFac.SelectedIndex = 0
+            End Try
+            chkIva.Enabled = False
+
+            ' Renglones de la factura (en dólares si la factura es en dólares)
+            cnnBDOpeCdxIns.ConnectionString = modstrcnnBDOpe2
+            dapCdx = New SqlDataAdapter("SELECT * FROM vwMov WHERE aCve = @Cve", cnnBDOpeCdxIns)
+            dapCdx.SelectCommand.Parameters.AddWithValue("@Cve", strClave)
+            dapCdx.SelectCommand.CommandTimeout = mTimeOut
+            Dim dasCdxIns As New DataSet
+            dapCdx.Fill(dasCdxIns, "tblCdxIns")
+            decTotSub = 0
+            Dim decCan As Decimal = 0
+            For Each dr As DataRow In dasCdxIns.Tables("tblCdxIns").Rows
+                If radD.Checked Then
+                    dr("aUni") = dr("aUni") / decTca
+                    dr("aExt") = dr("aUni") * dr("aCan")
+                End If
+                decTotSub = decTotSub + CDec(dr("aCan")) * CDec(dr("aUni"))
+                decCan = decCan + CDec(dr("aCan"))
+            Next
+            davCdxIns = dasCdxIns.Tables("tblCdxIns").DefaultView
+            grdCdx.DataSource = davCdxIns
+            lblEti.Text = Format(Math.Round(decCan, 0), "####")
+
+            ' Totales
+            decTotSub = Math.Round(decTotSub, 2)
+            decTotIva = Math.Round(decTotIva, 2)
+            decTotTot = Math.Round(decTotSub + decTotIva + decTotIeps - decTotRetIsr - decTotRetIva, 2)
+            mdecRetIsr = decTotRetIsr
+            mdecRetIva = decTotRetIva
+            lblReg.Text = davCdxIns.Count.ToString
+            lblSub.Text = Format(decTotSub, "#,##0.00")
+            txtIva.Text = Format(decTotIva, "#,##0.00")
+            lblRetIsr.Text = Format(decTotRetIsr, "#,##0.00")
+            lblRetIva.Text = Format(decTotRetIva, "#,##0.00")
+            lblTot.Text = Format(decTotTot, "#,##0.00")
+
+            ' Convierte a texto
+            claImpTxt.Clase_DblImporte = Convert.ToDouble(decTotTot)
+            claImpTxt.Clase_StrImporte = ""
+            If radP.Checked Then claImpTxt.Clase_StrMoneda = "P" Else claImpTxt.Clase_StrMoneda = "D"
+            claImpTxt.Clase_ConvierteImporteAtexto()
+            modImptxt = claImpTxt.Clase_StrImporte
+            If radP.Checked Then modImptxt = modImptxt & " M.N.)" Else modImptxt = modImptxt & " DLLS)"
+            lblImporteTexto.Text = modImptxt
+        Catch ex As Exception
+        Finally
+            cnnBDOpeCdxIns.Close()
+            cnnBDOpeCdxIns.Dispose()
+        End Try
+    End Sub
+
+    Private Sub Leer_Variables1()
+        Try
+            strEmp1 = davEti.Item(intI).Item("aEmp1")
+        Catch ex As Exception
+            strEmp1 = ""
+        End Try
+        Try
+            strCom1 = davEti.Item(intI).Item("aCom1")
+        Catch ex As Exception
+            strCom1 = ""
+        End Try
+        Try
+            strFac1 = davEti.Item(intI).Item("aFac1")
+        Catch ex As Exception
+            strFac1 = ""
+        End Try
+        Try
+            strFec1 = davEti.Item(intI).Item("aFec1")
+        Catch ex As Exception
+            strFec1 = ""
+        End Try
+        Try
+            strIns1 = davEti.Item(intI).Item("aIns1")
+        Catch ex As Exception
+            strIns1 = ""
+        End Try
+        Try
+            strDes1 = davEti.Item(intI).Item("aDes1")
+        Catch ex As Exception
+            strDes1 = ""
+        End Try
+        Try
+            strFol1 = davEti.Item(intI).Item("aFol1")
+        Catch ex As Exception
+            strFol1 = ""
+        End Try
+        Try
+            strFecCad1 = davEti.Item(intI).Item("aFecCad1")
+        Catch ex As Exception
+            strFecCad1 = ""
+        End Try
+    End Sub
+
+    Private Function PreparaStr(ByVal strValor As String) As String
+        ' Prepara el string (campo) que se va a grabar o a leer
+        If strValor.Trim = "" Then
+            Return "NULL"
+        Else
+            strValor = Replace(strValor, "'", "''")
+            Return ("'" & strValor.Trim & "'")
+        End If
+    End Function
+
+#End Region
+
 End Class

@@ -116,6 +116,7 @@ Partial Public Class frmCom_ManBorFac
             ' One connection is opened for the whole loop and closed after it, instead of one per
             ' document.
             cnnBDOpeCdxIns.Open()
+            Dim res As Object
             For intI = 0 To (davDoc.Count - 1)
                 PBar1.PerformStep()
                 Try
@@ -432,9 +433,9 @@ Partial Public Class frmCom_ManBorFac
         If Mid(modOpciones, intAut, 1) = "1" Then
             ' intJ is the loop field of Autoriza_Opciones. This method relies on it and on intAut
             ' being set just before the call.
-            ctrlMenu.Item(intJ).Enabled = True
+            ctrlMenu(intJ).Enabled = True
         Else
-            ctrlMenu.Item(intJ).Enabled = False
+            ctrlMenu(intJ).Enabled = False
         End If
     End Sub
     Private Sub Parametros_ProgressBar()

@@ -186,6 +186,7 @@ Partial Public Class frmCom_ManBorFac
         Cursor.Current = Cursors.WaitCursor
         Carga_Subtotal()
         Procesa_grid()
+        Exhibe_Factura()
         CalcularToolStripButton.Enabled = False
         Cursor.Current = Cursors.Default
     End Sub

@@ -20,10 +20,11 @@ Partial Public Class frmCom_ReimprimeFac
 
         'Se arman las cadenas para la conexión
         'a la base de datos de operación
-        modstrBDOpe = "BDOpe_" & modClaveLicencia & "_" & modAno
+        ' La base de operación es la de la sesión (BDOpe, modstrcnnBDOpe): no se rearma aquí.
+        'modstrBDOpe = "BDOpe_" & modClaveLicencia & "_" & modAno
         ' There is one operation database per license key and year. With POOLING=FALSE every Open
         ' creates a new physical connection, and Close really ends it.
-        modstrcnnBDOpe = "Data Source=" & modSvrSql & ";User ID=sa;Password=" & modPswSql & ";Initial Catalog=" & modstrBDOpe & ";POOLING=FALSE"
+        'modstrcnnBDOpe = "Data Source=" & modSvrSql & ";User ID=sa;Password=" & modPswSql & ";Initial Catalog=" & modstrBDOpe & ";POOLING=FALSE"
         ' Cleared first so that a document without an order, or one that is not found, does not
         ' keep the previous document's order.
         mIdOrdCom = ""

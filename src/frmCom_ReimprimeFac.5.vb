@@ -644,5 +644,87 @@ Partial Public Class frmCom_ReimprimeFac
         strUpc2 = ""
     End Sub
 #End Region
+#Region " Botones de la barra "
+    Private Sub ImprimirToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImprimirToolStripButton.Click
+        ' Reimprime la compra seleccionada
+        Cursor.Current = Cursors.WaitCursor
+        Exhibe_Factura()
+        Select Case modCc
+            Case "0" : modCc = "CONTADO"
+            Case "1" : modCc = "CREDITO"
+        End Select
+        If radP.Checked = True Then modMoneda = "PESOS" Else modMoneda = "DOLARES"
+        modDecIva = decTotIva
+        modDecTca = CDec(txtTca.Text)
+        modAloDes = lblAlm.Text.Trim
+        modStaRei = "R"
+        mTipFacRep = cmbTipoFac.SelectedIndex.ToString
+        If txtPed.Text = "" Then modRep = 46 Else modRep = 15
+        Try
+            modDecPorcIva = CDec(lblIva.Text)
+        Catch ex As Exception
+            modDecPorcIva = 0
+        End Try
+        modDataView = davCdxIns
+        Dim frmImp As New frmCom_ImpReportes
+        frmImp.ShowDialog()
+        frmImp.Dispose()
+        Cursor.Current = Cursors.Default
+        strTipo = "R"
+        strActividad = "Reporte: Reimprime compra " & txtFac.Text & ", " & dtpFec.Text & ", " & txtPrv.Text & ", " & lblPrv.Text.Trim
+        Registra_seguridad()
+    End Sub
+    Private Sub CalcularToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CalcularToolStripButton1.Click
+        ' Calcula subtotal y total de cada documento
+        Cursor.Current = Cursors.WaitCursor
+        Carga_Subtotal()
+        Procesa_grid()
+        Exhibe_Factura()
+        Cursor.Current = Cursors.Default
+        txtNombre.Focus()
+    End Sub
+    Private Sub InsertarToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InsertarToolStripButton.Click
+        ' Regresa la clave de la factura seleccionada
+        If grdDoc.CurrentRowIndex = -1 Then Exit Sub
+        Asigna_campos()
+        Me.Close()
+    End Sub
+    Private Sub Imprimir2ToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Imprimir2ToolStripButton.Click
+        ' Etiquetas por línea: 1 (índice 0) o 2 (índice 1)
+        mEti = cmbEti.SelectedIndex
+        Imprimir_Etiquetas()
+    End Sub
+    Private Sub ConsultarToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ConsultarToolStripButton.Click
+        ' Consulta el contenido de una etiqueta QRCode
+        Dim frmQR As New frmCom_LeerQRCode
+        frmQR.ShowDialog()
+        frmQR.Dispose()
+    End Sub
+    Private Sub GuardarToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GuardarToolStripButton.Click
+        ' Registra la factura en cuentas por pagar del servidor corporativo
+        strNumPrv = txtPrv.Text.Trim
+        strNumFac = txtFac.Text.Trim
+        Leer_Rfc()
+        Leer_PrvSvrCorp()
+        If Not bolExistePrv Then
+            MessageBox.Show("El proveedor con RFC " & strRfc & " no existe en el servidor corporativo.", "Aviso", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+        Leer_DocCxpSvrCorp()
+        If bolExisteDoc Then
+            MessageBox.Show("La factura " & strNumFac & " ya existe en cuentas por pagar del servidor corporativo.", "Aviso", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+        Grabar_DocCxpSvrCorp()
+        If bolErrCnx Then
+            MessageBox.Show("No se registró la factura " & strNumFac & " en el servidor corporativo.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
+        strTipo = "A"
+        strActividad = "Alta: CxP servidor corporativo, " & txtFac.Text & ", " & dtpFec.Text & ", " & txtPrv.Text & ", " & strNumPrvCorp
+        Registra_seguridad()
+        MessageBox.Show("Factura " & strNumFac & " registrada en el servidor corporativo.", "Aviso", MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
+#End Region
 #End Region
 End Class
