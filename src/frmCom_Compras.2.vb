@@ -14,7 +14,7 @@ Partial Public Class frmCom_Compras
 
 #Region "CONFIGURA FORMA"
 
-    Private Sub frmCom_Compras_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmCom_Compras_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' When the variable reads AMD64, the x86 Program Files folder is used instead of the
         ' default one.
@@ -71,6 +71,7 @@ Partial Public Class frmCom_Compras
 
         ' Asigna el tipo de movimiento
         cmbTip.SelectedIndex = intTipMov
+        strTipoMov = intTipMov.ToString
 
         Carga_controles()
         Autoriza_Opciones()
@@ -217,7 +218,7 @@ Partial Public Class frmCom_Compras
 
     End Sub
 
-    Private Sub frmCom_Compras_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmCom_Compras_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
     End Sub
 
 #End Region
@@ -321,7 +322,7 @@ Partial Public Class frmCom_Compras
 
 #Region "ALMACEN"
 
-    Private Sub txtAlm_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtAlm_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAlm.LostFocus
         Try
             ' Pads the warehouse to three digits, so "7" becomes "007". Text longer than three
             ' makes StrDup fail, and the Catch clears the field.
@@ -331,7 +332,7 @@ Partial Public Class frmCom_Compras
         End Try
     End Sub
 
-    Private Sub txtAlm_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtAlm_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAlm.TextChanged
         ' The lookup runs only once the code reaches full length, so partial typing does not
         ' query.
         If Len(txtAlm.Text) = txtAlm.MaxLength Then
@@ -367,7 +368,7 @@ Partial Public Class frmCom_Compras
         txtAlm.Focus()
     End Sub
 
-    Private Sub txtAlm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtAlm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtAlm.KeyDown
         If e.KeyCode = Keys.Enter Then
             ' Enter on an empty or zero code clears the field and keeps focus here.
             If Len(txtAlm.Text) = 0 Or Val(txtAlm.Text) = 0 Then
@@ -379,7 +380,7 @@ Partial Public Class frmCom_Compras
         End If
     End Sub
 
-    Private Sub txtAlm_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtAlm_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAlm.KeyPress
         ' Enter, Tab and Esc are swallowed so they never reach the text. Digits and other control
         ' keys pass, and everything else is dropped.
         If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
@@ -397,7 +398,7 @@ Partial Public Class frmCom_Compras
 
 #Region "TABLA DE IVA"
 
-    Private Sub chkIva_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkIva_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIva.CheckedChanged
         ' Checking chkIva removes the IVA table. Unchecking it restores the default from flag
         ' position 2 of modVecCom, or "1" if that is empty.
         If chkIva.Checked Then
@@ -422,13 +423,13 @@ Partial Public Class frmCom_Compras
         End If
     End Sub
 
-    Private Sub txtTabIva_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtTabIva_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTabIva.LostFocus
         If Len(txtTabIva.Text) = 0 Then
             txtTabIva.Text = "1"
         End If
     End Sub
 
-    Private Sub txtTabIva_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtTabIva_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTabIva.TextChanged
         If Len(txtTabIva.Text) = txtTabIva.MaxLength Then
             Leer_Iva()
             lblPorIva.Text = Format(decPiv, "#0.0000")
@@ -493,7 +494,7 @@ Partial Public Class frmCom_Compras
 
 #Region "TIPO DE INSUMO"
 
-    Private Sub txtTipIns_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtTipIns_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTipIns.TextChanged
 
         If Len(txtTipIns.Text) = txtTipIns.MaxLength Then
             ' Para el tipo de insumo
@@ -512,13 +513,13 @@ Partial Public Class frmCom_Compras
 
     End Sub
 
-    Private Sub txtTipIns_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtTipIns_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtTipIns.KeyDown
         If e.KeyCode = Keys.Enter Then
             txtIns.Focus()
         End If
     End Sub
 
-    Private Sub txtTipIns_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtTipIns_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtTipIns.KeyPress
         If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
             e.Handled = True
             Exit Sub
@@ -534,7 +535,7 @@ Partial Public Class frmCom_Compras
 
 #Region "DOLAR, PESOS Y EUROS"
 
-    Private Sub radP_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub radP_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radP.CheckedChanged
         If radP.Checked Then
             If ValidaCtaContab() = True Then
                 ErrorProv.SetError(txtAlm, "")
@@ -565,7 +566,7 @@ Partial Public Class frmCom_Compras
     ''' Else branch, and the button gaining it runs the first branch. That Else branch refreshes the
     ''' display to whichever currency is now checked, so the display is refreshed twice.
     ''' </summary>
-    Private Sub radD_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub radD_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radD.CheckedChanged
         If radD.Checked Then
             If ValidaCtaContab() = True Then
                 ErrorProv.SetError(txtAlm, "")
@@ -622,7 +623,7 @@ Partial Public Class frmCom_Compras
     ''' <summary>
     ''' Leaving the invoice field clears its error and rebuilds the entry when the grid has rows.
     ''' </summary>
-    Private Sub txtFac_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtFac_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFac.LostFocus
         ErrorProv.SetError(txtFac, "")
         If staCnx = "1" Then
             If davCdx.Count > 0 Then
@@ -706,7 +707,7 @@ Partial Public Class frmCom_Compras
                 End If
                 ' Flag 45 of modVecCom replaces the IVA table with the supplier zone value
                 ' strIvaZon.
-                If Mid(modVecCom, 45, 1) = True Then
+                If Mid(modVecCom, 45, 1) = "1" Then
                     txtTabIva.Text = strIvaZon
                 End If
                 ' The invoice type is locked once a supplier is accepted.
@@ -725,7 +726,7 @@ Partial Public Class frmCom_Compras
 
 #End Region
 
-    Private Sub dtpFec_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dtpFec_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpFec.ValueChanged
         If staCnx = "1" Then
             If davCdx.Count > 0 Then
                 bolDes = False

@@ -17,7 +17,7 @@ Partial Public Class frmCom_Compras
 
 #Region "Eventos"
 
-    Private Sub txtIns_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtIns_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtIns.TextChanged
 
         ' The item lookup starts only when the typed code reaches MaxLength exactly; shorter codes
         ' are completed by the Enter padding in txtIns_KeyDown.
@@ -129,7 +129,7 @@ Partial Public Class frmCom_Compras
 
     End Sub
 
-    Private Sub txtIns_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtIns_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtIns.KeyDown
 
         If e.KeyCode = Keys.Enter Then
 
@@ -182,7 +182,7 @@ Partial Public Class frmCom_Compras
 
     End Sub
 
-    Private Sub txtIns_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtIns_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtIns.KeyPress
 
         If e.KeyChar = Chr(Keys.Enter) Or e.KeyChar = Chr(Keys.Tab) Or e.KeyChar = Chr(Keys.Escape) Then
             e.Handled = True
@@ -236,7 +236,7 @@ Partial Public Class frmCom_Compras
 
     End Sub
 
-    Private Sub txtCan_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtCan_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCan.KeyDown
         If e.KeyCode = Keys.Enter Then
 
             'Leo el valor en la variable double
@@ -358,7 +358,7 @@ Partial Public Class frmCom_Compras
 
     End Sub
 
-    Private Sub txtCan_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtCan_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCan.KeyPress
 
         If e.KeyChar = Chr(Keys.Enter) Or e.KeyChar = Chr(Keys.Tab) Or e.KeyChar = Chr(Keys.Escape) Then
             e.Handled = True
@@ -373,7 +373,7 @@ Partial Public Class frmCom_Compras
 
     End Sub
 
-    Private Sub txtUni_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtUni_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtUni.KeyDown
 
         If e.KeyCode = Keys.Enter Then
 
@@ -424,7 +424,7 @@ Partial Public Class frmCom_Compras
 
     End Sub
 
-    Private Sub txtUni_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtUni_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtUni.KeyPress
 
         If e.KeyChar = Chr(Keys.Enter) Or e.KeyChar = Chr(Keys.Tab) Or e.KeyChar = Chr(Keys.Escape) Then
             e.Handled = True
@@ -467,7 +467,7 @@ Partial Public Class frmCom_Compras
 
     End Sub
 
-    Private Sub txtIva_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtIva.KeyPress
+    Private Sub txtIva_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtIva.KeyPress, txtRetIsr.KeyPress, txtRetIva.KeyPress
 
         If e.KeyChar = Chr(Keys.Enter) Or e.KeyChar = Chr(Keys.Tab) Or e.KeyChar = Chr(Keys.Escape) Then
             e.Handled = True
@@ -558,7 +558,7 @@ Partial Public Class frmCom_Compras
 
     End Sub
 
-    Private Sub txtDescuento_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDescuento.KeyPress
+    Private Sub txtDescuento_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDescuento.KeyPress, txtDsc.KeyPress
 
         If e.KeyChar = Chr(Keys.Enter) Or e.KeyChar = Chr(Keys.Tab) Or e.KeyChar = Chr(Keys.Escape) Then
             e.Handled = True
@@ -572,7 +572,7 @@ Partial Public Class frmCom_Compras
     End Sub
 
 
-    Private Sub Eliminar_InsumosCero()
+    Private Sub Eliminar_InsumosCero() Handles EliminarToolStripButton1.Click
 
         Cursor.Current = Cursors.WaitCursor
 
@@ -688,7 +688,7 @@ Partial Public Class frmCom_Compras
     End Sub
 
 
-    Private Sub btnBorrar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnBorrar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBorrar.Click
 
         'Checo si esta todo vacío
 
@@ -763,7 +763,7 @@ Partial Public Class frmCom_Compras
 
     End Sub
 
-    Private Sub btnGrabar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnGrabar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGrabar.Click
 
         'Leer los valores en un string.
         Try
@@ -902,7 +902,7 @@ Partial Public Class frmCom_Compras
 
     End Sub
 
-    Private Sub mnuConAlm_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuConAlm_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuConAlm.Click
 
         Dim frmCA As New frmCom_ConsultaAlmacen
         frmCA.ShowDialog()
@@ -918,7 +918,7 @@ Partial Public Class frmCom_Compras
 
     End Sub
 
-    Private Sub mnuAltAlm_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuAltAlm_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuAltAlm.Click
 
         Dim frmAAl As New frmCom_AltaAlmacen
         frmAAl.ShowDialog()
@@ -928,7 +928,7 @@ Partial Public Class frmCom_Compras
 
     End Sub
 
-    Private Sub mnuConIva_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConIva_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConIva.Click
 
         Dim frmCat As New frmCom_ConsultarIvas
         frmCat.ShowDialog()
@@ -943,7 +943,7 @@ Partial Public Class frmCom_Compras
 
     End Sub
 
-    Private Sub mnuAltIva_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuAltIva_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuAltIva.Click
 
         Dim frmAAl As New frmCom_AltIva
         frmAAl.ShowDialog()
@@ -958,7 +958,7 @@ Partial Public Class frmCom_Compras
 
     End Sub
 
-    Private Sub Facturas_Resumen()
+    Private Sub Facturas_Resumen() Handles ResumenToolStripMenuItem.Click
 
         modRep = 10
         modTip = 0
@@ -978,7 +978,7 @@ Partial Public Class frmCom_Compras
 
     End Sub
 
-    Private Sub Facturas_Detalle()
+    Private Sub Facturas_Detalle() Handles DetalleToolStripMenuItem.Click
 
         modRep = 15
         modTip = 0
@@ -997,7 +997,7 @@ Partial Public Class frmCom_Compras
 
     End Sub
 
-    Private Sub Modificar_Facturas()
+    Private Sub Modificar_Facturas() Handles ModificarFacturasToolStripMenuItem.Click
 
         Cursor.Current = Cursors.WaitCursor
 

@@ -10,7 +10,7 @@ Partial Public Class frmCom_Compras
     Dim decPorIeps As Decimal            '   % de IEPS del insumo.
 
     'SOLO ES LLAMADO DESDE EL MENU DE BOTONES
-    Private Sub Ordenes_DeCompra()
+    Private Sub Ordenes_DeCompra() Handles ConsultarremisionesToolStripMenuItem.Click, ConsultarPedidosPendientesToolStripMenuItem.Click
 
         If Len(txtFac.Text) = 0 Then
             Beep()
@@ -358,7 +358,7 @@ Partial Public Class frmCom_Compras
         End If
     End Sub
 
-    Private Sub Iniciar_Forma()
+    Private Sub Iniciar_Forma() Handles NuevoToolStripButton.Click
         Call Proceso_cancelar()
         txtIva.Text = ""
         txtDescuento.Text = ""
@@ -370,7 +370,7 @@ Partial Public Class frmCom_Compras
         txtFac.Focus()
     End Sub
 
-    Private Sub Proceso_cancelar()
+    Private Sub Proceso_cancelar() Handles CancelarToolStripButton.Click
 
         Call Inicializar_Campos()
         Call Exhibe_Parametros()
@@ -591,6 +591,23 @@ Partial Public Class frmCom_Compras
 
     End Sub
 
+    Private Sub Registra_EnGrid3()
+        ' Renglón de una agrupación con el insumo, descripción, unidad y costo leídos por Leer_Ins2.
+        Tipo_de_Cambio()
+        decExt = decCan * decUni
+        Try
+            Dim drvAgr As DataRowView = davCdx.AddNew
+            drvAgr("aIns") = strClaveIns.Trim : drvAgr("aTxt") = strDes.Trim : drvAgr("aCan") = decCan : drvAgr("aUco") = strUni.Trim
+            drvAgr("aUni") = decUni : drvAgr("aExt") = decExt : drvAgr("aTiv") = strTiv : drvAgr("aIva") = decExt * decIvaIns / 100 : drvAgr("aPes") = 0
+            drvAgr.EndEdit()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
+        End Try
+        Calcula_total()
+        Calcula_TotalExt()
+        bolNuevoCdx = True
+    End Sub
+
     ''' <summary>
     ''' Unlike Registra_EnGrid, no packing conversion is applied here, and aPes, aUem and aFem are
     ''' left unset.
@@ -622,6 +639,329 @@ Partial Public Class frmCom_Compras
 
         bolNuevoCdx = True
 
+    End Sub
+
+    Private Sub Inicializar_Campos()
+        ' Forma en blanco para una factura nueva: fechas del año de trabajo, encabezado, totales,
+        ' póliza, orden de compra o remisiones recibidas; controles inactivos hasta el almacén.
+        Try
+            dtpFec.MinDate = New Date(CInt(modAno), 1, 1)
+            dtpFec.MaxDate = New Date(CInt(modAno), 12, 31)
+        Catch ex As Exception
+        End Try
+        bolFolFis = False : txtUuid.Text = "" : txtFac.Text = "" : txtPrv.Text = "" : lblPrv.Text = ""
+        txtDsc.Text = "" : decDsc = 0 : decDescuento = 0 : lblDom.Text = "" : lblCiu.Text = "" : lblPorIva.Text = ""
+        lblZon.Text = "" : lblDescZon.Text = "" : lblZn.Visible = False : lblZon.Visible = False : lblDescZon.Visible = False
+        btnDes.Visible = False : txtDes.Visible = False : txtDscPro.Visible = False
+        strCtaAlm = "" : strCtaIva = "" : strCtaPrv = "" : strNomAlm = "" : strNomIva = "" : strNomPrv = ""
+        strCtaPrv2 = "" : strNomPrv2 = "" : strCtaPrv3 = "" : strNomPrv3 = "" : strRfc = ""
+        strCta = "" : strNom = "" : strRef = "" : strCon = "" : decDeb = 0 : decHab = 0 : bolDes = False
+        lblDebe.Text = "" : lblHaber.Text = "" : lblReg2.Text = ""
+        lblOc.Text = "" : fraOc.Visible = False : intOcRem = 0 : strNumRem = "" : strRemisiones = ""
+        Inicializar_Totales()
+        If radP.Checked Then Exhibe_Pesos() Else Exhibe_Dolares()
+        For Each ctlErr As Control In New Control() {txtAlm, txtFac, txtPrv, txtDsc, txtDescuento, txtIva, txtTca, txtUuid, txtCan, txtIns}
+            ErrorProv.SetError(ctlErr, "")
+        Next
+        If staCnx = "1" Then Carga_FormatoGrid2()
+        bolNuevoCdx = True
+        ActivarInactivar_controles(False)
+        ActivarInactivar_Insumo(False)
+        btnBorrar.Visible = False : btnGrabar.Visible = False
+        ActivarInactivar_Grabar(davCdx.Count > 0)
+        txtAlm.Text = "" : lblAlm.Text = "" : txtTabIva.Text = "" : lblExi.Text = "" : lblUni.Text = "" : lblIva.Text = ""
+        txtTca.Text = Format(modTca, "##0.00000")
+        Try
+            dtpFec.Value = Today
+        Catch ex As Exception
+        End Try
+        txtPed.Text = "" : txtAdu.Text = modAdu : dtpFei.Value = Today
+        If Mid(modVecCom, 62, 1) = "1" Then chkCre.Enabled = False
+    End Sub
+
+    Private Sub Inicializar_Totales()
+        ' Totales de la factura en cero.
+        decTotSub = 0 : decTotIva = 0 : decTotTot = 0 : decTotRetIsr = 0 : decTotRetIva = 0 : mdecIeps = 0 : decDescuento = 0
+        lblSub.Text = "" : txtIva.Text = "" : lblTot.Text = "" : txtRetIsr.Text = "" : txtRetIva.Text = "" : txtIeps.Text = ""
+        lblImporteTexto.Text = "" : lblReg.Text = "" : lblDls.Text = ""
+        Inicializar_SubDot()
+    End Sub
+
+    Private Sub Inicializar_SubDot()
+        ' Subtotales e iva por tasa para la DIOT en cero.
+        For intDot As Integer = 0 To 3
+            decSubDot(intDot) = 0 : decIvaDot(intDot) = 0
+        Next
+    End Sub
+
+    Private Sub Inicializar_Insumo()
+        ' Datos del insumo en blanco para capturar el siguiente renglón.
+        txtTipIns.Enabled = True : txtIns.Enabled = True
+        txtTipIns.Text = "" : txtIns.Text = "" : lblIns.Text = "" : txtCan.Text = "" : lblUni.Text = "" : lblExi.Text = "" : txtUni.Text = ""
+        txtCan.Enabled = False : btnLimpiar.Visible = False
+    End Sub
+
+    Private Sub Limpiar_Insumo()
+        ' Borra el insumo en captura y regresa a la clave.
+        Inicializar_Insumo()
+        Autoriza_Unitario()
+        txtUni.Enabled = False
+        txtTipIns.Focus()
+    End Sub
+
+    Private Sub Inactivar_Insumo()
+        ' La captura de renglones espera a que se acepte el proveedor.
+        ActivarInactivar_Insumo(False)
+    End Sub
+
+    Private Sub Focus_Insumo()
+        ' Captura del siguiente insumo: por código UPC o por tipo y clave.
+        txtUpc.Visible = chkUpc.Checked
+        If chkUpc.Checked Then
+            txtUpc.Text = ""
+            txtUpc.Focus()
+        Else
+            txtTipIns.Focus()
+        End If
+    End Sub
+
+    Private Sub ActivarInactivar_Grabar(ByVal bolValor As Boolean)
+        ' Guardar, Nuevo e Imprimir; iva, ieps y retenciones se capturan sólo con la posición 71.
+        GuardarToolStripButton.Enabled = bolValor : NuevoToolStripButton.Enabled = bolValor : ImprimirToolStripButton.Enabled = bolValor
+        Dim bolImp As Boolean = bolValor And Mid(modVecCom, 71, 1) = "1"
+        txtIva.Enabled = bolImp : lblIepsTit.Enabled = bolImp : txtIeps.Enabled = bolImp : txtRetIsr.Enabled = bolImp : txtRetIva.Enabled = bolImp
+        txtDescuento.Enabled = bolValor
+    End Sub
+
+    Private Sub ActivarInactivar_Desc(ByVal bolValor As Boolean)
+        ' Modificar el concepto de la póliza.
+        ConceptoToolStripButton.Enabled = bolValor
+    End Sub
+
+    Private Sub ActivarInactivar_controles(ByVal bolValor As Boolean)
+        ' Datos del encabezado de la factura.
+        For Each ctlEnc As Control In New Control() {txtUuid, txtTabIva, txtTca, chkIva, fraMon, txtFac, txtDsc, txtPrv, dtpFec, txtPed, dtpFei, txtAdu}
+            ctlEnc.Enabled = bolValor
+        Next
+    End Sub
+
+    Private Sub ActivarInactivar_Insumo(ByVal bolValor As Boolean)
+        ' Tipo y clave del insumo; cantidad, unitario, iva, ieps y descuento esperan al insumo.
+        txtTipIns.Enabled = bolValor : txtIns.Enabled = bolValor
+        txtCan.Enabled = False : txtUni.Enabled = False
+        txtIva.Enabled = False : lblIepsTit.Enabled = False : txtIeps.Enabled = False : txtDescuento.Enabled = False
+    End Sub
+
+    Private Sub Autoriza_Unitario()
+        ' La posición 8 de modVecCom en "0" impide capturar el precio.
+        txtUni.Enabled = (Mid(modVecCom, 8, 1) <> "0")
+    End Sub
+
+    Private Sub Msg_Error()
+        MsgErr(0) = "Este campo requiere información"
+        MsgErr(1) = "No se permite la comilla"
+        MsgErr(2) = "Sólo números"
+        MsgErr(3) = "Sólo letras"
+        MsgErr(4) = "Seleccione una fecha"
+        MsgErr(5) = "Opción inválida"
+        MsgErr(6) = "No existe la clave de ciudad"
+        MsgErr(7) = "No existe la tabla de iva"
+    End Sub
+
+    Private Sub Exhibe_Dolares()
+        lblMon.Text = "Dólares" : lblMon.ForeColor = Color.Green : lblImporteTexto.ForeColor = Color.Green
+        grdCdx.CaptionText = "Factura  en  Dólares" : grdCdx.CaptionBackColor = Color.Green
+    End Sub
+
+    Private Sub Exhibe_Euros()
+        lblMon.Text = "Euros" : lblMon.ForeColor = Color.Red : lblImporteTexto.ForeColor = Color.Red
+        grdCdx.CaptionText = "Factura  en  Euros" : grdCdx.CaptionBackColor = Color.Red
+    End Sub
+
+    Private Sub Exhibe_Pesos()
+        lblMon.Text = "Pesos" : lblMon.ForeColor = Color.Blue : lblImporteTexto.ForeColor = Color.Blue
+        grdCdx.CaptionText = "Factura  en  Pesos" : grdCdx.CaptionBackColor = Color.Blue
+    End Sub
+
+    Private Sub Exhibe_Parametros() Handles ParametrosToolStripButton.Click
+        ' Parámetros de la captura: almacén, tipo de cambio, iva por insumo o tabla de iva, moneda,
+        ' aduana, crédito y los marcos que se permiten según modVecCom.
+        txtAlm.Text = modAlmCom
+        Leer_Almacen()
+        txtTca.Text = Format(modTca, "###0.00000")
+        chkIva.Checked = (Mid(modVecCom, 3, 1) = "1")
+        If chkIva.Checked Then
+            txtTabIva.Text = "" : lblIva.Text = "" : txtTabIva.Enabled = False : lblPorIva.Text = ""
+        Else
+            txtTabIva.Enabled = True : txtTabIva.Text = Mid(modVecCom, 2, 1)
+            If Len(txtTabIva.Text) = 0 Then txtTabIva.Text = "1"
+            Leer_Iva()
+            lblPorIva.Text = Format(decPiv, "#0.0000")
+        End If
+        If Mid(modVecCom, 4, 1) = "0" Then radP.Checked = True Else radD.Checked = True
+        txtAdu.Text = modAdu
+        fraMon.Enabled = (Mid(modVecCom, 7, 1) <> "0")
+        fraIva.Enabled = (Mid(modVecCom, 3, 1) <> "0")
+        fraTabIva.Enabled = (Mid(modVecCom, 5, 1) <> "0")
+        fraTipCam.Enabled = (Mid(modVecCom, 6, 1) <> "0")
+        fraPedimento.Visible = (Mid(modVecCom, 11, 1) <> "0")
+        If Mid(modVecCom, 8, 1) = "0" Then txtUni.Enabled = False
+        chkCre.Checked = (Mid(modVecCom, 59, 1) <> "0")
+    End Sub
+
+    Private Sub Proceso_claveAlm()
+        ' Almacén capturado: se activan el encabezado y la captura de insumos.
+        ActivarInactivar_controles(True)
+        ActivarInactivar_Insumo(True)
+        btnBorrar.Visible = False : btnGrabar.Visible = False
+        ActivarInactivar_Grabar(davCdx.Count > 0)
+        Leer_Almacen()
+        txtTipIns.Focus()
+    End Sub
+
+    Private Sub Carga_FormatoCdx()
+        ' Renglones de la factura vacíos (estructura de vwMov) en grdCdx.
+        Try
+            dasCdx.Clear()
+            cnnBDOpeCdx.ConnectionString = modstrcnnBDOpe
+            cnnBDOpeCdx.Open()
+            strCdx = "SELECT * FROM vwMov WHERE aCve  = " & PreparaStr(StrDup(18, "0"))
+            dapCdx.SelectCommand = New SqlCommand(strCdx, cnnBDOpeCdx)
+            dapCdx.Fill(dasCdx, "tblCdx")
+            davCdx = dasCdx.Tables("tblCdx").DefaultView
+            grdCdx.DataSource = davCdx
+        Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
+        Finally
+            dapCdx.Dispose()
+            cnnBDOpeCdx.Close()
+            cnnBDOpeCdx.Dispose()
+        End Try
+    End Sub
+
+    Private Sub Calcula_total()
+        ' Subtotal e iva de los renglones (tasa de la tabla de iva, o la del insumo cuando el iva va
+        ' por insumo: chkIva), retenciones, ieps y total de la factura.
+        Dim decTasa As Decimal
+        decTotSub = 0 : decTotIva = 0
+        Inicializar_SubDot()
+        For intRen As Integer = 0 To davCdx.Count - 1
+            decTem = CDec(davCdx(intRen)("aCan")) * CDec(davCdx(intRen)("aUni"))
+            If chkIva.Checked = False Then
+                decTasa = decPiv
+            Else
+                Leer_Costo_PorIva(davCdx(intRen)("aIns").ToString.Trim)
+                decTasa = decPorIva
+                decSubDot(Val(strDiot)) += decTem : decIvaDot(Val(strDiot)) += decTem * decTasa / 100
+            End If
+            davCdx(intRen)("aIva") = decTem * decTasa / 100
+            decTotSub += decTem : decTotIva += decTem * decTasa / 100
+        Next
+        lblReg.Text = davCdx.Count.ToString
+        If davCdx.Count = 0 Then Exit Sub
+        fraMon.Enabled = False
+        decTotSub = Math.Round(decTotSub, 2) : decTotIva = Math.Round(decTotIva, 2)
+        Calcular_Retenciones()
+        decTotRetIsr = Math.Round(decTotRetIsr, 2) : decTotRetIva = Math.Round(decTotRetIva, 2)
+        decTotTot = Math.Round(decTotSub + decTotIva - decTotRetIsr - decTotRetIva + mdecIeps, 2)
+        txtRetIsr.Text = Format(decTotRetIsr, "#,##0.00") : txtRetIva.Text = Format(decTotRetIva, "#,##0.00") : txtIeps.Text = Format(mdecIeps, "#,##0.00")
+        lblSub.Text = Format(decTotSub, "#,##0.00") : txtIva.Text = Format(decTotIva, "#,##0.00") : lblTot.Text = Format(decTotTot, "#,##0.00")
+        mdecRetIsr = decTotRetIsr : mdecRetIva = decTotRetIva
+        ' Subtotal en dólares cuando los precios se capturan en dólares (chkDls).
+        Tipo_de_Cambio()
+        fraDls.Visible = chkDls.Checked
+        lblDls.Text = If(chkDls.Checked, Format(decTotSub / decTca, "#,##0.00"), "")
+    End Sub
+
+    Private Sub Calcular_Retenciones()
+        ' Retenciones por tipo de factura: 1 y 2 isr e iva sobre el subtotal; 3 iva sobre el iva;
+        ' 4 a 6 iva sobre los insumos que recuperan; 7 isr (resico).
+        Select Case cmbTipoFac.SelectedIndex
+            Case 0
+                decTotRetIsr = 0 : decTotRetIva = 0
+            Case 1, 2
+                decTotRetIva = decTotSub * mdecPorRetIva / 100 : decTotRetIsr = decTotSub * mdecPorRetIsr / 100
+            Case 3
+                decTotRetIsr = 0 : decTotRetIva = decTotIva * mdecPorDes / 100
+            Case 4, 5, 6
+                decTotRetIsr = 0
+                Calcular_SubTotRecRes()
+                decTotRetIva = decSubTotRecRes * If(cmbTipoFac.SelectedIndex = 4, mdecPorRecRes, If(cmbTipoFac.SelectedIndex = 5, mdecPorFle, mdecPorOut)) / 100
+            Case 7
+                decTotRetIva = 0 : decTotRetIsr = decTotSub * mdecPorRetIsrResico / 100
+        End Select
+    End Sub
+
+    Private Sub Calcular_SubTotRecRes()
+        ' Subtotal de los renglones cuyo insumo tiene "1" en la posición 100 de OpeIns_Vec.
+        decSubTotRecRes = 0
+        If davCdx.Count = 0 Then Exit Sub
+        Try
+            cnnBDOpeIns2.ConnectionString = modstrcnnBDOpe
+            cnnBDOpeIns2.Open()
+            cmdIns2 = New SqlCommand("SELECT OpeIns_Vec FROM OpeIns WHERE OpeIns_Cve = @Cve", cnnBDOpeIns2)
+            cmdIns2.Parameters.Add("@Cve", SqlDbType.VarChar, 6)
+            For intRen As Integer = 0 To davCdx.Count - 1
+                cmdIns2.Parameters("@Cve").Value = davCdx(intRen)("aIns").ToString.Trim
+                strVec = If(cmdIns2.ExecuteScalar(), "").ToString
+                If Mid(strVec, 100, 1) = "1" Then decSubTotRecRes += CDec(davCdx(intRen)("aExt"))
+            Next
+        Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
+        Finally
+            cmdIns2.Dispose()
+            cnnBDOpeIns2.Close()
+            cnnBDOpeIns2.Dispose()
+        End Try
+    End Sub
+
+    Private Sub Calcula_TotalExt()
+        ' Total con letra en la moneda de la factura y, con la interfase contable, la póliza.
+        claImpTxt.Clase_DblImporte = decTotTot
+        claImpTxt.Clase_StrImporte = ""
+        claImpTxt.Clase_StrMoneda = If(radP.Checked, "P", If(radD.Checked, "D", "E"))
+        claImpTxt.Clase_ConvierteImporteAtexto()
+        modImptxt = claImpTxt.Clase_StrImporte & If(radP.Checked, " M.N.)", If(radD.Checked, " DLLS)", " EUROS)"))
+        lblImporteTexto.Text = modImptxt
+        If staCnx = "1" AndAlso ValidaCtaContab() Then
+            bolDes = False
+            If bolRep = False Then Asignar_StrCon()
+            Crear_PolizaContab()
+        End If
+    End Sub
+
+    Private Sub ReCalcular()
+        ' Total con el iva, el ieps, el descuento y las retenciones capturados a mano.
+        decTotIva = Importe(txtIva.Text) : mdecIeps = Importe(txtIeps.Text) : decDescuento = Importe(txtDescuento.Text)
+        decTotRetIsr = Importe(txtRetIsr.Text) : decTotRetIva = Importe(txtRetIva.Text)
+        mdecRetIsr = decTotRetIsr : mdecRetIva = decTotRetIva
+        decTotTot = Math.Round(decTotSub + decTotIva - decTotRetIsr - decTotRetIva + mdecIeps, 2)
+        lblTot.Text = Format(decTotTot, "#,##0.00")
+        Calcula_TotalExt()
+    End Sub
+
+    Private Sub Aplicar_Descuento()
+        ' Prorratea el descuento (decPorDsc: descuento entre subtotal) en el precio de cada renglón.
+        For intRen As Integer = 0 To davCdx.Count - 1
+            davCdx(intRen)("aUni") = CDec(davCdx(intRen)("aUni")) * (1 - decPorDsc)
+            davCdx(intRen)("aExt") = CDec(davCdx(intRen)("aUni")) * CDec(davCdx(intRen)("aCan"))
+        Next
+        Calcula_total()
+        Calcula_TotalExt()
+    End Sub
+
+    Private Sub Verificar_Impresion()
+        ' Sólo una factura con renglones se puede imprimir.
+        ImprimirToolStripButton.Enabled = davCdx.Count > 0
+    End Sub
+
+    Private Sub Verificar_CarpetaFE()
+        ' Carpetas de los CFD (XML) de compras y ventas del año.
+        Try
+            If strPathCfdCom <> "" AndAlso Not Directory.Exists(strPathCfdCom & "\Xml") Then Directory.CreateDirectory(strPathCfdCom & "\Xml")
+            If strPathCfdVta <> "" AndAlso Not Directory.Exists(strPathCfdVta) Then Directory.CreateDirectory(strPathCfdVta)
+        Catch ex As Exception
+        End Try
     End Sub
 
 End Class

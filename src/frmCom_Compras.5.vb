@@ -561,4 +561,289 @@ Partial Public Class frmCom_Compras
             cnnBDOpePorIva.Dispose()
         End Try
     End Sub
+    Private Function PreparaStr(ByVal strValor As String) As String
+        ' Vacío da la palabra NULL; si no, el valor entre comillas con las comillas duplicadas.
+        If strValor Is Nothing OrElse strValor.Trim = "" Then Return "NULL"
+        strValor = Replace(strValor, "'", "''")
+        Return "'" & strValor.Trim & "'"
+    End Function
+
+    Private Function Importe(ByVal strValor As String) As Decimal
+        ' Importe capturado en una caja de texto; lo que no es número vale cero.
+        Try
+            Return CDec(strValor)
+        Catch ex As Exception
+            Return 0
+        End Try
+    End Function
+
+    Private Sub Leer_Prv()
+        ' Proveedor txtPrv: rfc, nombre, domicilio, ciudad, tipo de tercero, cuentas contables (pesos,
+        ' complementaria en dólares y en euros), zona, días y límite de crédito.
+        bolExistePrv = False : strRfc = ""
+        Try
+            cnnBDOpePrv.ConnectionString = modstrcnnBDOpe
+            cnnBDOpePrv.Open()
+            cmdProveedores = New SqlCommand("SELECT * FROM OpePrv WHERE OpePrv_Cve = @Cve", cnnBDOpePrv)
+            cmdProveedores.Parameters.AddWithValue("@Cve", txtPrv.Text.Trim)
+            darProveedores = cmdProveedores.ExecuteReader
+            If darProveedores.Read Then
+                Dim Cad = Function(intCol As Integer) If(darProveedores.IsDBNull(intCol), "", darProveedores.GetValue(intCol).ToString.Trim)
+                strRfc = Cad(1) : lblPrv.Text = Cad(2) : lblDom.Text = Cad(3) : strCiu = Cad(5)
+                strTipTer = If(Cad(14) = "", "04", Cad(14))
+                strCtaPrv = Cad(16) : strNomPrv = Cad(17) : strCtaPrv2 = Cad(18) : strNomPrv2 = Cad(19) : lblZon.Text = Cad(20)
+                intDias = If(darProveedores.IsDBNull(24), 0, CInt(darProveedores.GetValue(24)))
+                decLimCre = If(darProveedores.IsDBNull(25), 0, CDec(darProveedores.GetValue(25)))
+                strCtaPrv3 = Cad(32) : strNomPrv3 = Cad(33)
+                bolExistePrv = True
+            End If
+            darProveedores.Close()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
+        Finally
+            cmdProveedores.Dispose()
+            cnnBDOpePrv.Close()
+            cnnBDOpePrv.Dispose()
+        End Try
+        If bolExistePrv Then
+            Leer_Ciudad()
+            lblCiu.Text = lblCiu.Text.Trim & ", " & strEdo
+            modCiu = lblCiu.Text.Trim
+            If Mid(modVecCom, 45, 1) = "1" Then
+                lblZn.Visible = True : lblZon.Visible = True : lblDescZon.Visible = True
+                Leer_Zona()
+            End If
+        End If
+    End Sub
+
+    Private Sub Leer_Ciudad()
+        ' Ciudad (lblCiu) y estado (strEdo) de la clave strCiu.
+        bolExisteCiu = False
+        Try
+            cnnBDOpeCiu.ConnectionString = modstrcnnBDOpe
+            cnnBDOpeCiu.Open()
+            cmdCiudades = New SqlCommand("SELECT * FROM OpeCiu WHERE OpeCiu_Cve = @Cve", cnnBDOpeCiu)
+            cmdCiudades.Parameters.AddWithValue("@Cve", If(strCiu, ""))
+            darCiudades = cmdCiudades.ExecuteReader
+            If darCiudades.Read Then
+                lblCiu.Text = If(darCiudades.IsDBNull(1), "", darCiudades.GetString(1).Trim)
+                strEdo = If(darCiudades.IsDBNull(2), "", darCiudades.GetString(2).Trim)
+                bolExisteCiu = True
+            End If
+            darCiudades.Close()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
+        Finally
+            cmdCiudades.Dispose()
+            cnnBDOpeCiu.Close()
+            cnnBDOpeCiu.Dispose()
+        End Try
+    End Sub
+
+    Private Sub Leer_Zona()
+        ' Zona del proveedor (lblZon): descripción, cuenta de iva de la zona y si causa iva. Si no
+        ' existe, la cuenta queda vacía.
+        lblDescZon.Text = "" : strCta2 = "" : strDesCta2 = "" : strIvaZon = "0" : bolExisteZon = False
+        Try
+            cnnBDOpeZon.ConnectionString = modstrcnnBDOpe
+            cnnBDOpeZon.Open()
+            cmdZon = New SqlCommand("SELECT * FROM OpeZon WHERE OpeZon_Cve = @aZon", cnnBDOpeZon)
+            cmdZon.Parameters.AddWithValue("@aZon", lblZon.Text.Trim)
+            darZon = cmdZon.ExecuteReader
+            If darZon.Read Then
+                Dim Cad = Function(intCol As Integer) If(darZon.IsDBNull(intCol), "", darZon.GetString(intCol).Trim)
+                lblDescZon.Text = Cad(1) : strCta2 = Cad(2) : strDesCta2 = Cad(3)
+                strIvaZon = If(Cad(4) = "", "0", Cad(4))
+                bolExisteZon = True
+            End If
+            darZon.Close()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
+        Finally
+            cmdZon.Dispose()
+            cnnBDOpeZon.Close()
+            cnnBDOpeZon.Dispose()
+        End Try
+    End Sub
+
+    Private Sub Leer_Ins2()
+        ' Insumo strClaveIns de una agrupación o de un archivo, con cnnBDOpe ya abierta por quien
+        ' llama: descripción, unidad, costo (en dólares si la factura es en dólares) y tabla de iva.
+        ' Si no existe, la cantidad queda en cero.
+        Tipo_de_Cambio()
+        bolExisteIns = False : strDes = "" : strUni = "" : decUni = 0
+        Try
+            cmdIns2 = New SqlCommand("SELECT * FROM OpeIns WHERE OpeIns_Cve = @Cve", cnnBDOpe)
+            cmdIns2.Parameters.AddWithValue("@Cve", If(strClaveIns, ""))
+            darIns2 = cmdIns2.ExecuteReader
+            If darIns2.Read Then
+                strDes = If(darIns2.IsDBNull(1), "", darIns2.GetString(1).Trim)
+                strUni = If(darIns2.IsDBNull(2), "", darIns2.GetString(2).Trim)
+                If Not darIns2.IsDBNull(4) Then decUni = darIns2.GetDecimal(4)
+                If radD.Checked Then decUni = decUni / decTca
+                strTiv = If(darIns2.IsDBNull(14), "1", darIns2.GetString(14).Trim)
+                bolExisteIns = True
+            Else
+                decCan = 0
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
+        Finally
+            If darIns2 IsNot Nothing AndAlso Not darIns2.IsClosed Then darIns2.Close()
+            cmdIns2.Dispose()
+        End Try
+    End Sub
+
+    Private Sub Leer_Grupo()
+        ' Existencia de la agrupación elegida (modClaveGpo).
+        bolExisteGpo = False
+        Try
+            cnnBDOpeCdx3.ConnectionString = modstrcnnBDOpe
+            cnnBDOpeCdx3.Open()
+            cmdGpo = New SqlCommand("SELECT COUNT(*) FROM OpeGpo WHERE OpeGpo_Clave = @Clave", cnnBDOpeCdx3)
+            cmdGpo.Parameters.AddWithValue("@Clave", If(modClaveGpo, ""))
+            bolExisteGpo = CInt(cmdGpo.ExecuteScalar()) > 0
+        Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
+        Finally
+            cmdGpo.Dispose()
+            cnnBDOpeCdx3.Close()
+            cnnBDOpeCdx3.Dispose()
+        End Try
+    End Sub
+
+    Private Sub Exhibe_Cdx3()
+        ' Insumos y cantidades de la agrupación modClaveGpo (vwStk) en davCdx3.
+        Try
+            cnnBDOpeCdx3.ConnectionString = modstrcnnBDOpe
+            cnnBDOpeCdx3.Open()
+            dapCdx3.SelectCommand = New SqlCommand("SELECT * FROM vwStk WHERE aGpo = @Gpo", cnnBDOpeCdx3)
+            dapCdx3.SelectCommand.Parameters.AddWithValue("@Gpo", If(modClaveGpo, ""))
+            dasCdx3 = New DataSet
+            dapCdx3.Fill(dasCdx3, "tblCdx3")
+            datCdx3 = dasCdx3.Tables("tblCdx3")
+            davCdx3 = datCdx3.DefaultView
+        Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
+        Finally
+            dapCdx3.Dispose()
+            cnnBDOpeCdx3.Close()
+            cnnBDOpeCdx3.Dispose()
+        End Try
+    End Sub
+
+    Private Sub Leer_Pedimento2()
+        ' Pedimento elegido (modClavePedimento): número, fecha y aduana.
+        Try
+            cnnBDOpe2.ConnectionString = modstrcnnBDOpe
+            cnnBDOpe2.Open()
+            cmdDoc2 = New SqlCommand("SELECT OpePed_Ped, OpePed_Fec, OpePed_Adu FROM OpePed WHERE OpePed_Ped = @Ped", cnnBDOpe2)
+            cmdDoc2.Parameters.AddWithValue("@Ped", modClavePedimento)
+            darDoc2 = cmdDoc2.ExecuteReader
+            If darDoc2.Read Then
+                txtPed.Text = darDoc2.GetString(0).Trim
+                If Not darDoc2.IsDBNull(1) Then dtpFei.Value = darDoc2.GetDateTime(1)
+                txtAdu.Text = If(darDoc2.IsDBNull(2), "", darDoc2.GetString(2).Trim)
+            End If
+            darDoc2.Close()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
+        Finally
+            cmdDoc2.Dispose()
+            cnnBDOpe2.Close()
+            cnnBDOpe2.Dispose()
+        End Try
+    End Sub
+
+    Private Sub Leer_CtaContab()
+        ' Nombre (strDesc) de la cuenta contable strCtaContab en el catálogo de contabilidad.
+        strDesc = "" : bolExisteCnt = False
+        Try
+            cnnBDCntNomCta.ConnectionString = modstrcnnBDCnt
+            cnnBDCntNomCta.Open()
+            cmdCuenta = New SqlCommand("SELECT CntCat_Nom FROM CntCat WHERE CntCat_Clave = @Cta", cnnBDCntNomCta)
+            cmdCuenta.Parameters.AddWithValue("@Cta", If(strCtaContab, ""))
+            darCuenta = cmdCuenta.ExecuteReader
+            If darCuenta.Read Then
+                strDesc = If(darCuenta.IsDBNull(0), "", darCuenta.GetString(0).Trim)
+                bolExisteCnt = True
+            End If
+            darCuenta.Close()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
+        Finally
+            cmdCuenta.Dispose()
+            cnnBDCntNomCta.Close()
+            cnnBDCntNomCta.Dispose()
+        End Try
+    End Sub
+
+    Private Sub Leer_PrvSvrCorp()
+        ' Proveedor del servidor corporativo con el rfc strRfc: su número (strNumPrvCorp) y nombre.
+        strNumPrvCorp = "" : strNomPrvCorp = ""
+        Try
+            cnnBDOpePrvCorp.ConnectionString = strcnnBDSvrCorpOpe
+            cnnBDOpePrvCorp.Open()
+            cmdProveedores = New SqlCommand("SELECT OpePrv_Cve, OpePrv_Nom FROM OpePrv WHERE OpePrv_Rfc = @Rfc", cnnBDOpePrvCorp)
+            cmdProveedores.Parameters.AddWithValue("@Rfc", If(strRfc, ""))
+            darProveedores = cmdProveedores.ExecuteReader
+            If darProveedores.Read Then
+                strNumPrvCorp = darProveedores(0).ToString.Trim
+                strNomPrvCorp = darProveedores(1).ToString.Trim
+            End If
+            darProveedores.Close()
+        Catch ex As Exception
+        Finally
+            cmdProveedores.Dispose()
+            cnnBDOpePrvCorp.Close()
+            cnnBDOpePrvCorp.Dispose()
+        End Try
+    End Sub
+
+    Private Sub Existe_Upc()
+        ' Insumo con el código UPC de strUpc. Si existe, se pone su clave en txtTipIns y txtIns, lo
+        ' que hace su lectura (txtIns_TextChanged).
+        bolExisteUpc = False
+        Try
+            cnnBDOpeUpc.ConnectionString = modstrcnnBDOpe
+            cnnBDOpeUpc.Open()
+            cmdUpc = New SqlCommand(strUpc, cnnBDOpeUpc)
+            darUpc = cmdUpc.ExecuteReader
+            If darUpc.Read Then
+                strClaveIns = darUpc.GetString(0).Trim
+                strNomIns = If(darUpc.IsDBNull(1), "", darUpc.GetString(1).Trim)
+                bolExisteUpc = True
+            End If
+            darUpc.Close()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
+        Finally
+            cmdUpc.Dispose()
+            cnnBDOpeUpc.Close()
+            cnnBDOpeUpc.Dispose()
+        End Try
+        If bolExisteUpc Then
+            txtTipIns.Text = Mid(strClaveIns, 1, 1)
+            txtIns.Text = Mid(strClaveIns, 2)
+        End If
+    End Sub
+
+    Private Sub Leer_Factura()
+        ' Factura strClave de la base origen (cnnBDOpe2 y cnnBDOpeCdxIns, abiertas por
+        ' Registrar_facturas): encabezado OpeDoc, renglones OpeMov e ieps por renglón OpeMov2.
+        Try
+            dasDoc2 = New DataSet
+            dasCdxIns = New DataSet
+            dapDoc2.SelectCommand = New SqlCommand("SELECT * FROM OpeDoc WHERE OpeDoc_Cve = @Cve", cnnBDOpe2)
+            dapDoc2.SelectCommand.Parameters.AddWithValue("@Cve", strClave)
+            dapDoc2.Fill(dasDoc2, "OpeDoc")
+            For Each strTab As String In New String() {"OpeMov", "OpeMov2"}
+                dapCdxIns.SelectCommand = New SqlCommand("SELECT * FROM " & strTab & " WHERE " & strTab & "_Cve = @Cve", cnnBDOpeCdxIns)
+                dapCdxIns.SelectCommand.Parameters.AddWithValue("@Cve", strClave)
+                dapCdxIns.Fill(dasCdxIns, strTab)
+            Next
+        Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString)
+        End Try
+    End Sub
 End Class

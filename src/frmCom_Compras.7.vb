@@ -21,7 +21,7 @@ Partial Public Class frmCom_Compras
 #End Region
 
     'Proceso para agregar días al campo de fecha de factura
-    Private Sub Exhibe_DiasCad()
+    Private Sub Exhibe_DiasCad() Handles dtpFecCad.ValueChanged
         Try
             ' The difference is in whole days between the invoice date and the due date, with
             ' times ignored. For example, the 1st to the 31st gives 30. It is negative if the due
@@ -84,7 +84,7 @@ Sigue:
         Consultar_Presupuestos()
     End Sub
 
-    Private Sub Consultar_Presupuestos()
+    Private Sub Consultar_Presupuestos() Handles ConsultarRemisionesToolStripMenuItem1.Click
         Cursor.Current = Cursors.WaitCursor
         modTip = 0  'OCOM y OMPR
         modFac = 1
@@ -436,7 +436,7 @@ Sigue:
                 ' DataSet table names are looked up without regard to case when no other table
                 ' differs only by case, so "tblCdxIns" finds the table filled as "tblcdxIns".
                 davCdxIns = dasCdxIns.Tables("tblCdxIns").DefaultView
-                If grdCdx.CurrentRowIndex <> -1 Then
+                If grdCdx.CurrentRowIndex <> -1 AndAlso davCdx.Count > 0 Then
                     grdCdx.Select(0)
                 End If
             End If

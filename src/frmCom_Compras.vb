@@ -111,40 +111,40 @@ Partial Public Class frmCom_Compras
     ''' closed before another command executes on that same connection. Readers on different
     ''' connections can stay open together.
     ''' </summary>
-    Private cnnBDOpe As SqlConnection
-    Private cnnBDOpeIva As SqlConnection
-    Private cnnBDOpe3 As SqlConnection
-    Private cnnBDCnt3 As SqlConnection
-    Private cnnBDOpeUpc As SqlConnection
-    Private cnnBDDot As SqlConnection
-    Private cnnBDDotDoc As SqlConnection
-    Private cnnBDOpeSel As SqlConnection
-    Private cnnBDOpeTri As SqlConnection
-    Private cnnBDOpePre As SqlConnection
-    Private cnnBDOpeOc As SqlConnection
-    Private cnnBDOpeIns2 As SqlConnection
-    Private cnnBDOpePrv As SqlConnection
-    Private cnnBDOpePrvCorp As SqlConnection
-    Private cnnBDOpeMov As SqlConnection
-    Private cnnBDOpeAud As SqlConnection
-    Private cnnBDOpeIni As SqlConnection
-    Private cnnBDOpeCom As SqlConnection
-    Private cnnBDOpeDoc As SqlConnection
-    Private cnnBDCnt As SqlConnection
-    Private cnnBDCxp As SqlConnection
-    Private cnnBDOpeCiu As SqlConnection
-    Private cnnBDOpeCdx As SqlConnection
-    Private cnnBDOpeCdx3 As SqlConnection
-    Private cnnBDOpeCdxIns As SqlConnection
-    Private cnnBDOpePorIva As SqlConnection
-    Private cnnBDInsExp As SqlConnection
-    Private cnnBDOpe2 As SqlConnection
-    Private cnnBDOpeAlm As SqlConnection
-    Private cnnBDOpeZon As SqlConnection
-    Private cnnBDOpeS As SqlConnection
-    Private cnnBDTip As SqlConnection
+    Private cnnBDOpe As New SqlConnection
+    Private cnnBDOpeIva As New SqlConnection
+    Private cnnBDOpe3 As New SqlConnection
+    Private cnnBDCnt3 As New SqlConnection
+    Private cnnBDOpeUpc As New SqlConnection
+    Private cnnBDDot As New SqlConnection
+    Private cnnBDDotDoc As New SqlConnection
+    Private cnnBDOpeSel As New SqlConnection
+    Private cnnBDOpeTri As New SqlConnection
+    Private cnnBDOpePre As New SqlConnection
+    Private cnnBDOpeOc As New SqlConnection
+    Private cnnBDOpeIns2 As New SqlConnection
+    Private cnnBDOpePrv As New SqlConnection
+    Private cnnBDOpePrvCorp As New SqlConnection
+    Private cnnBDOpeMov As New SqlConnection
+    Private cnnBDOpeAud As New SqlConnection
+    Private cnnBDOpeIni As New SqlConnection
+    Private cnnBDOpeCom As New SqlConnection
+    Private cnnBDOpeDoc As New SqlConnection
+    Private cnnBDCnt As New SqlConnection
+    Private cnnBDCxp As New SqlConnection
+    Private cnnBDOpeCiu As New SqlConnection
+    Private cnnBDOpeCdx As New SqlConnection
+    Private cnnBDOpeCdx3 As New SqlConnection
+    Private cnnBDOpeCdxIns As New SqlConnection
+    Private cnnBDOpePorIva As New SqlConnection
+    Private cnnBDInsExp As New SqlConnection
+    Private cnnBDOpe2 As New SqlConnection
+    Private cnnBDOpeAlm As New SqlConnection
+    Private cnnBDOpeZon As New SqlConnection
+    Private cnnBDOpeS As New SqlConnection
+    Private cnnBDTip As New SqlConnection
 
-    Private claImpTxt As claseImporteAtexto
+    Private claImpTxt As New claseImporteAtexto
 
     ''' <summary>
     ''' Fill appends rows to a table that already holds rows instead of replacing them. Filling 5
@@ -152,8 +152,8 @@ Partial Public Class frmCom_Compras
     ''' case matching rows are refreshed. Clear the DataSet before refilling when a fresh result is
     ''' wanted.
     ''' </summary>
-    Private dapCnt As SqlDataAdapter
-    Private dasCnt As DataSet
+    Private dapCnt As New SqlDataAdapter
+    Private dasCnt As New DataSet
     ''' <summary>
     ''' An open SqlDataReader keeps its connection busy until Close is called. A reader held in a
     ''' field outlives the method that opened it, so it has to be closed on every path, including
@@ -161,190 +161,190 @@ Partial Public Class frmCom_Compras
     ''' InvalidOperationException.
     ''' </summary>
     Private darCnt As SqlDataReader
-    Private cmdCnt As SqlCommand
-    Private davCnt As DataView
+    Private cmdCnt As New SqlCommand
+    Private davCnt As New DataView
     Private strCnt As String
 
-    Private dapCnt5 As SqlDataAdapter
+    Private dapCnt5 As New SqlDataAdapter
     Private strCnt5 As String
 
-    Private dapDot As SqlDataAdapter
-    Private dasDot As DataSet
+    Private dapDot As New SqlDataAdapter
+    Private dasDot As New DataSet
     Private darDot As SqlDataReader
-    Private cmdDot As SqlCommand
-    Private davDot As DataView
+    Private cmdDot As New SqlCommand
+    Private davDot As New DataView
     Private strDot As String
 
-    Private dapDoc2 As SqlDataAdapter
-    Private cmdDoc2 As SqlCommand
+    Private dapDoc2 As New SqlDataAdapter
+    Private cmdDoc2 As New SqlCommand
     Private darDoc2 As SqlDataReader
-    Private dasDoc2 As DataSet
-    Private davDoc2 As DataView
+    Private dasDoc2 As New DataSet
+    Private davDoc2 As New DataView
     Private strDoc2 As String
 
-    Private dapUpc As SqlDataAdapter
-    Private cmdUpc As SqlCommand
+    Private dapUpc As New SqlDataAdapter
+    Private cmdUpc As New SqlCommand
     Private darUpc As SqlDataReader
-    Private dasUpc As DataSet
+    Private dasUpc As New DataSet
     Private strUpc As String
 
     ''' <summary>
     ''' A DataView reads its table live. Rows added, deleted or changed in the table show through
     ''' the view, and RowFilter and Sort apply on top without copying rows.
     ''' </summary>
-    Private davTri As DataView
+    Private davTri As New DataView
 
-    Private dapTri As SqlDataAdapter
-    Private dasTri As DataSet
-    Private datTri As DataTable
+    Private dapTri As New SqlDataAdapter
+    Private dasTri As New DataSet
+    Private datTri As New DataTable
     Private strTri As String
-    Private cmdTri As SqlCommand
+    Private cmdTri As New SqlCommand
     Private darTri As SqlDataReader
 
-    Private dapOc As SqlDataAdapter
-    Private cmdOc As SqlCommand
+    Private dapOc As New SqlDataAdapter
+    Private cmdOc As New SqlCommand
     Private darOc As SqlDataReader
-    Private dasOc As DataSet
-    Private davOc As DataView
-    Private datOc As DataTable
+    Private dasOc As New DataSet
+    Private davOc As New DataView
+    Private datOc As New DataTable
     Private strOc As String
 
-    Private dapZon As SqlDataAdapter
-    Private cmdZon As SqlCommand
+    Private dapZon As New SqlDataAdapter
+    Private cmdZon As New SqlCommand
     Private darZon As SqlDataReader
-    Private dasZon As DataSet
+    Private dasZon As New DataSet
     Private strZon As String
 
-    Private davAud As DataView
+    Private davAud As New DataView
 
-    Private dapAud As SqlDataAdapter
-    Private dasAud As DataSet
-    Private datAud As DataTable
+    Private dapAud As New SqlDataAdapter
+    Private dasAud As New DataSet
+    Private datAud As New DataTable
     Private strAud As String
-    Private cmdAud As SqlCommand
+    Private cmdAud As New SqlCommand
     Private darAud As SqlDataReader
 
-    Private dapIns As SqlDataAdapter
-    Private cmdIns As SqlCommand
+    Private dapIns As New SqlDataAdapter
+    Private cmdIns As New SqlCommand
     Private darIns As SqlDataReader
-    Private dasIns As DataSet
+    Private dasIns As New DataSet
     Private strIns As String
-    Private dapIns2 As SqlDataAdapter
-    Private cmdIns2 As SqlCommand
+    Private dapIns2 As New SqlDataAdapter
+    Private cmdIns2 As New SqlCommand
     Private darIns2 As SqlDataReader
-    Private dasIns2 As DataSet
+    Private dasIns2 As New DataSet
     Private strIns2 As String
 
-    Private davCdx As DataView
+    Private davCdx As New DataView
 
-    Private dapCdx As SqlDataAdapter
-    Private dasCdx As DataSet
-    Private datCdx As DataTable
+    Private dapCdx As New SqlDataAdapter
+    Private dasCdx As New DataSet
+    Private datCdx As New DataTable
     Private strCdx As String
-    Private cmdCdx As SqlCommand
+    Private cmdCdx As New SqlCommand
     Private darCdx As SqlDataReader
-    Private davCdx2 As DataView
+    Private davCdx2 As New DataView
 
-    Private dapCdx2 As SqlDataAdapter
-    Private dasCdx2 As DataSet
-    Private datCdx2 As DataTable
+    Private dapCdx2 As New SqlDataAdapter
+    Private dasCdx2 As New DataSet
+    Private datCdx2 As New DataTable
     Private strCdx2 As String
-    Private cmdCdx2 As SqlCommand
+    Private cmdCdx2 As New SqlCommand
     Private darCdx2 As SqlDataReader
-    Private davCdx3 As DataView
-    Private dapCdx3 As SqlDataAdapter
-    Private dasCdx3 As DataSet
-    Private datCdx3 As DataTable
+    Private davCdx3 As New DataView
+    Private dapCdx3 As New SqlDataAdapter
+    Private dasCdx3 As New DataSet
+    Private datCdx3 As New DataTable
     Private strCdx3 As String
-    Private cmdCdx3 As SqlCommand
+    Private cmdCdx3 As New SqlCommand
     Private darCdx3 As SqlDataReader
 
-    Private davCdxIns As DataView
+    Private davCdxIns As New DataView
 
-    Private dapCdxIns As SqlDataAdapter
-    Private dasCdxIns As DataSet
-    Private datCdxIns As DataTable
+    Private dapCdxIns As New SqlDataAdapter
+    Private dasCdxIns As New DataSet
+    Private datCdxIns As New DataTable
     Private strCdxIns As String
-    Private cmdCdxIns As SqlCommand
+    Private cmdCdxIns As New SqlCommand
     Private darCdxIns As SqlDataReader
 
-    Private davPre As DataView
+    Private davPre As New DataView
 
-    Private dapPre As SqlDataAdapter
-    Private dasPre As DataSet
-    Private datPre As DataTable
+    Private dapPre As New SqlDataAdapter
+    Private dasPre As New DataSet
+    Private datPre As New DataTable
     Private strPre As String
-    Private cmdPre As SqlCommand
+    Private cmdPre As New SqlCommand
     Private darPre As SqlDataReader
 
-    Private davTip As DataView
+    Private davTip As New DataView
 
-    Private dapTip As SqlDataAdapter
-    Private dasTip As DataSet
-    Private datTip As DataTable
+    Private dapTip As New SqlDataAdapter
+    Private dasTip As New DataSet
+    Private datTip As New DataTable
     Private strTipX As String
-    Private cmdTip As SqlCommand
+    Private cmdTip As New SqlCommand
     Private darTip As SqlDataReader
 
-    Private dapAlm As SqlDataAdapter
-    Private cmdAlm As SqlCommand
+    Private dapAlm As New SqlDataAdapter
+    Private cmdAlm As New SqlCommand
     Private darAlm As SqlDataReader
-    Private dasAlm As DataSet
+    Private dasAlm As New DataSet
     Private strAlm As String
 
-    Private dapPed As SqlDataAdapter
+    Private dapPed As New SqlDataAdapter
     Private strPed As String
 
-    Private dapDoc As SqlDataAdapter
-    Private cmdDoc As SqlCommand
+    Private dapDoc As New SqlDataAdapter
+    Private cmdDoc As New SqlCommand
     Private darDoc As SqlDataReader
-    Private dasDoc As DataSet
+    Private dasDoc As New DataSet
     Private strDoc As String
 
-    Private dapCompras As SqlDataAdapter
-    Private cmdCompras As SqlCommand
+    Private dapCompras As New SqlDataAdapter
+    Private cmdCompras As New SqlCommand
     Private darCompras As SqlDataReader
-    Private dasCompras As DataSet
+    Private dasCompras As New DataSet
     Private strCompras As String
 
-    Private dapCiudades As SqlDataAdapter
+    Private dapCiudades As New SqlDataAdapter
     Private darCiudades As SqlDataReader
-    Private cmdCiudades As SqlCommand
+    Private cmdCiudades As New SqlCommand
     Private strCiudades As String
 
     Private strDatos As String
-    Private cmdDatos As SqlCommand
+    Private cmdDatos As New SqlCommand
 
-    Private cmdIva As SqlCommand
+    Private cmdIva As New SqlCommand
     Private darIva As SqlDataReader
-    Private dasIva As DataSet
-    Private dapIva As SqlDataAdapter
+    Private dasIva As New DataSet
+    Private dapIva As New SqlDataAdapter
     Private strIva As String
 
-    Private cmdPorIva As SqlCommand
+    Private cmdPorIva As New SqlCommand
     Private darPorIva As SqlDataReader
-    Private dasPorIva As DataSet
-    Private dapPorIva As SqlDataAdapter
+    Private dasPorIva As New DataSet
+    Private dapPorIva As New SqlDataAdapter
     Private strPorIva As String
 
-    Private dapProveedores As SqlDataAdapter
-    Private cmdProveedores As SqlCommand
+    Private dapProveedores As New SqlDataAdapter
+    Private cmdProveedores As New SqlCommand
     Private darProveedores As SqlDataReader
-    Private dasProveedores As DataSet
+    Private dasProveedores As New DataSet
     Private strProveedores As String
 
-    Private dapSel As SqlDataAdapter
-    Private cmdSel As SqlCommand
+    Private dapSel As New SqlDataAdapter
+    Private cmdSel As New SqlCommand
     Private darSel As SqlDataReader
-    Private dasSel As DataSet
-    Private datSel As DataTable
-    Private davSel As DataView
+    Private dasSel As New DataSet
+    Private datSel As New DataTable
+    Private davSel As New DataView
     Private strSel As String
 
-    Private dapGpo As SqlDataAdapter
-    Private cmdGpo As SqlCommand
+    Private dapGpo As New SqlDataAdapter
+    Private cmdGpo As New SqlCommand
     Private darGpo As SqlDataReader
-    Private dasGpo As DataSet
+    Private dasGpo As New DataSet
     Private strGpo As String
 
     Private dr1 As DataRow, dr2 As DataRow, dr3 As DataRow, dr4 As DataRow, dr5 As DataRow, dr6 As DataRow
@@ -386,8 +386,8 @@ Partial Public Class frmCom_Compras
     ''' Array fields such as MsgErr and ctrlSel start as Nothing. UBound or any index on them throws
     ''' until ReDim gives them a size.
     ''' </summary>
-    Private strCvePol As String, MsgErr() As String, strZfac As String
-    Private ctrlSel() As CheckBox, intMax As Integer, strMax As String
+    Private strCvePol As String, MsgErr(10) As String, strZfac As String
+    Private ctrlSel(10) As CheckBox, intMax As Integer, strMax As String
     ''' <summary>
     ''' Decimal keeps money amounts free of binary rounding: 0.1D + 0.2D is exactly 0.3, where
     ''' Double gives 0.30000000000000004. Results beyond about 7.9E+28 throw OverflowException
@@ -426,12 +426,12 @@ Partial Public Class frmCom_Compras
 
     Private decPan As Decimal, decFco As Decimal, decEmp As Decimal, decPes As Decimal
 
-    Private cnnBDCnt2 As SqlConnection
-    Private cnnBDCntCdx As SqlConnection
-    Private cnnBDCntNomCta As SqlConnection
-    Private cnnBDCntfolio As SqlConnection
+    Private cnnBDCnt2 As New SqlConnection
+    Private cnnBDCntCdx As New SqlConnection
+    Private cnnBDCntNomCta As New SqlConnection
+    Private cnnBDCntfolio As New SqlConnection
 
-    Private cmdNomCta As SqlConnection
+    Private cmdNomCta As New SqlConnection
     Private strNomCta As String
 
     Private strCtaM123 As String
@@ -448,7 +448,7 @@ Partial Public Class frmCom_Compras
     Private strClavePol As String
     Private strDescPol As String
 
-    Private strClaveCnt As String
+    Private strClaveCnt As String = "0001"
     Private bolExisteNivInf As Boolean
     Private bolExisteCnt As Boolean
     Private bolExisteRegistro As Boolean
@@ -469,46 +469,46 @@ Partial Public Class frmCom_Compras
     Private strArchX As String
     Private strFile As String
 
-    Private dapCuenta As SqlDataAdapter
-    Private cmdCuenta As SqlCommand
+    Private dapCuenta As New SqlDataAdapter
+    Private cmdCuenta As New SqlCommand
     Private darCuenta As SqlDataReader
     Private strCuenta As String
 
-    Private cmdMov As SqlCommand
+    Private cmdMov As New SqlCommand
     Private darMov As SqlDataReader
-    Private dasMov As DataSet
-    Private dapMov As SqlDataAdapter
+    Private dasMov As New DataSet
+    Private dapMov As New SqlDataAdapter
     Private strMov As String
-    Private davMov As DataView
-    Private datMov As DataTable
+    Private davMov As New DataView
+    Private datMov As New DataTable
 
-    Private cmdIni As SqlCommand
+    Private cmdIni As New SqlCommand
     Private darIni As SqlDataReader
-    Private dasIni As DataSet
-    Private dapIni As SqlDataAdapter
+    Private dasIni As New DataSet
+    Private dapIni As New SqlDataAdapter
     Private strIni As String
-    Private davIni As DataView
-    Private datIni As DataTable
+    Private davIni As New DataView
+    Private datIni As New DataTable
 
-    Private dapPol As SqlDataAdapter
-    Private cmdPol As SqlCommand
+    Private dapPol As New SqlDataAdapter
+    Private cmdPol As New SqlCommand
     Private darPol As SqlDataReader
     Private strPol As String
 
-    Private dapTipPol As SqlDataAdapter
-    Private cmdTipPol As SqlCommand
+    Private dapTipPol As New SqlDataAdapter
+    Private cmdTipPol As New SqlCommand
     Private darTipPol As SqlDataReader
-    Private dasTipPol As DataSet
+    Private dasTipPol As New DataSet
     Private strTipPol As String
 
-    Private dapNivInf As SqlDataAdapter
-    Private cmdNivInf As SqlCommand
+    Private dapNivInf As New SqlDataAdapter
+    Private cmdNivInf As New SqlCommand
     Private darNivInf As SqlDataReader
     Private strNivInf As String
 
     Private strIncFolioCnt As String
 
-    Private cmdFolio As SqlCommand
+    Private cmdFolio As New SqlCommand
     Private strFolio As String
     Private intFolio As Integer
     Private intFolioCheque As Integer
@@ -518,8 +518,8 @@ Partial Public Class frmCom_Compras
 
     Private intAut As Integer
 
-    Private intMaxOpc As Integer
-    Private ctrlMenu() As MenuItem
+    Private intMaxOpc As Integer = 6
+    Private ctrlMenu(6) As MenuItem
     Private decIni As Decimal
     Private decEnt As Decimal
 
@@ -612,7 +612,7 @@ Partial Public Class frmCom_Compras
     ''' ReDim Preserve keeps existing values but can resize only the last dimension. A plain ReDim
     ''' resets every element of these Decimal arrays to 0.
     ''' </summary>
-    Private decSubDot() As Decimal, decIvaDot() As Decimal, decSel() As Decimal
+    Private decSubDot(4) As Decimal, decIvaDot(4) As Decimal, decSel(100) As Decimal
     Private decSub As Decimal
 
     Private decTotRetIsr As Decimal, decTotRetIva As Decimal
