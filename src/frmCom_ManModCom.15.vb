@@ -500,7 +500,7 @@ Partial Public Class frmCom_ManModCom
 
     End Sub
 
-    Private Sub FacturasToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FacturasToolStripButton1.Click
+    Private Sub FacturasToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FacturasToolStripButton1.Click, mnuConFacDet.Click
 
         modRep = 15
         modTip = 0
@@ -524,7 +524,7 @@ Partial Public Class frmCom_ManModCom
         txtTipIns.Focus()
     End Sub
 
-    Private Sub ResumenToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ResumenToolStripButton.Click
+    Private Sub ResumenToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ResumenToolStripButton.Click, mnuConFacRes.Click
 
         modRep = 10
         modTip = 0
