@@ -27,22 +27,21 @@ Public Class Dialogos
     End Sub
 
     Private Sub Atender()
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If Not f.Modal OrElse Not f.Visible OrElse atendidas.Contains(f) Then Continue For
-            atendidas.Add(f)
-            If f.GetType.Name = "MessageBoxForm" Then
-                Dim campo = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                Mensajes.Add(f.Text & ": " & If(campo Is Nothing, "", CStr(campo.GetValue(f))))
-                f.DialogResult = Respuesta
-            ElseIf manejadores.ContainsKey(f.GetType) Then
-                manejadores(f.GetType)(f)
-                If f.Visible Then f.Close()
-            Else
-                Mensajes.Add(f.GetType.Name)
-                f.Close()
-            End If
-            Exit For
-        Next
+        ' El diálogo de más adentro es la última forma modal visible; se le insiste en cada tic hasta que cierra.
+        Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+        If f Is Nothing Then Return
+        Dim nueva = atendidas.Add(f)
+        If f.GetType.Name = "MessageBoxForm" Then
+            Dim campo = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+            If nueva Then Mensajes.Add(f.Text & ": " & If(campo Is Nothing, "", CStr(campo.GetValue(f))))
+            f.DialogResult = Respuesta
+        ElseIf nueva AndAlso manejadores.ContainsKey(f.GetType) Then
+            manejadores(f.GetType)(f)
+            If f.Visible Then f.Close()
+        Else
+            If nueva Then Mensajes.Add(f.GetType.Name)
+            f.Close()
+        End If
     End Sub
 
 End Class
