@@ -373,8 +373,9 @@ Partial Public Class frmCom_Compras
     Private Sub Proceso_cancelar() Handles CancelarToolStripButton.Click
 
         Call Inicializar_Campos()
-        Call Exhibe_Parametros()
+        ' Grid first: Exhibe_Parametros recalculates the totals from any lines still in it.
         Call Carga_FormatoCdx()
+        Call Exhibe_Parametros()
 
         ' Recording is enabled only while the grid already has lines.
         If davCdx.Count > 0 Then

@@ -943,11 +943,14 @@ Partial Public Class frmCom_Compras
         strCta = strCtaPrv : strNom = strNomPrv : decDeb = 0 : decHab = Importe(lblTot.Text)
         Registra_EnGrid2()
         decDif -= decHab
+        Dim intCom As Integer = davCdx2.Count
         If radD.Checked Then strCta = strCtaPrv2 : strNom = strNomPrv2 : decHab = decDif : Registra_EnGrid2()
         If radE.Checked Then strCta = strCtaPrv3 : strNom = strNomPrv3 : decHab = decDif : Registra_EnGrid2()
         If decDescuento <> 0 Then strCta = modCtaComPrv : strNom = modNomComPrv : decHab = decDescuento : Registra_EnGrid2()
         Poliza_Retenciones()
         Calcula_total2()
+        ' The dollar or euro line also leaves out the discount and the retentions, credited apart.
+        If Not radP.Checked Then davCdx2(intCom)("aHab") = CDec(davCdx2(intCom)("aHab")) + decDebe - decHaber : Calcula_total2()
     End Sub
 
     Private Sub Poliza_Retenciones()

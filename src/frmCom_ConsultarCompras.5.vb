@@ -386,6 +386,8 @@ Partial Public Class frmCom_ConsultarCompras
             If Not dasCdx Is Nothing Then
                 davCdx = New DataView
                 davCdx = dasCdx.Tables("tabCdx").DefaultView
+                ' Sin renglón nuevo: bajo Mono una rejilla de sólo lectura vacía truena al recibir el foco.
+                davCdx.AllowNew = False
                 grdCdx.DataSource = davCdx
             End If
         Catch ex As Exception

@@ -23,6 +23,8 @@ Partial Public Class frmCom_ConsultarCompras
             If dasCdx IsNot Nothing Then
                 davCdx = New DataView
                 davCdx = dasCdx.Tables("tabCdx").DefaultView
+                ' Sin renglón nuevo: bajo Mono una rejilla de sólo lectura vacía truena al recibir el foco.
+                davCdx.AllowNew = False
             End If
 
         Catch ex As Exception

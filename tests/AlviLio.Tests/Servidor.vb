@@ -111,4 +111,9 @@ Public Module Privado
     Public Function Llamar(objeto As Object, metodo As String, ParamArray args() As Object) As Object
         Return objeto.GetType.GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).Invoke(objeto, args)
     End Function
+
+    ''' <summary>Da valor a un campo privado de una forma, como lo haría su propio código.</summary>
+    Public Sub Asignar(objeto As Object, campo As String, valor As Object)
+        objeto.GetType.GetField(campo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(objeto, valor)
+    End Sub
 End Module
