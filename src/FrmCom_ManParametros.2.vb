@@ -187,7 +187,7 @@ Partial Public Class frmCom_ManParametros
         End If
 
     End Sub
-    Private Sub txtIva0_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtIva0_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtIva0.LostFocus
         Try
             ' The value is reformatted with two decimals, for example 16 to "16.00" and 1234.5 to
             ' "1234.50". Input that CDec cannot read becomes 16.00.
@@ -197,12 +197,12 @@ Partial Public Class frmCom_ManParametros
         End Try
 
     End Sub
-    Private Sub txtIva1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtIva1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtIva1.LostFocus
         Try
             ' Input that cannot be read becomes 1.00.
-            Me.txtTca.Text = Format(CDec(Me.txtTca.Text), "###0.00")
+            Me.txtIva1.Text = Format(CDec(Me.txtIva1.Text), "###0.00")
         Catch ex As Exception
-            Me.txtTca.Text = Format(1, "###0.00")
+            Me.txtIva1.Text = Format(1, "###0.00")
         End Try
 
     End Sub

@@ -109,7 +109,7 @@ Partial Public Class frmCom_ManCtaIva
 
         End Try
     End Sub
-    Private Sub mnuConCatCta2_Click(sender As Object, e As EventArgs)
+    Private Sub mnuConCatCta2_Click(sender As Object, e As EventArgs) Handles mnuConCatCta2.Click
         Dim frmBusqueda As frmCom_CatCtaDesMay
 
         Try
@@ -157,7 +157,7 @@ Partial Public Class frmCom_ManCtaIva
 
         End Try
     End Sub
-    Private Sub mnuConCatCta3_Click(sender As Object, e As EventArgs)
+    Private Sub mnuConCatCta3_Click(sender As Object, e As EventArgs) Handles mnuConCatCta3.Click
         Dim frmBusqueda As frmCom_CatCtaDesMay
 
         Try

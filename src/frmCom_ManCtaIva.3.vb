@@ -309,7 +309,7 @@ Partial Public Class frmCom_ManCtaIva
                 End If
         End Select
     End Sub
-    Private Sub txtCc2x_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtCc2x_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCc2x.TextChanged
         If Len(txtcc2x.Text) = txtcc2x.MaxLength Then
             ' Second segment of the x row. It is looked up as "major sub" with sp_NomSub, and the
             ' text is cleared when the account is not found.
@@ -328,14 +328,14 @@ Partial Public Class frmCom_ManCtaIva
         End If
     End Sub
 
-    Private Sub txtCc2x_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtCc2x_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCc2x.KeyUp
         If e.KeyCode = Keys.Up Or e.KeyCode = Keys.Escape Then
             txtCc1x.Focus()
         End If
 
     End Sub
 
-    Private Sub txtCc2x_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtCc2x_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCc2x.KeyDown
         If e.KeyCode = Keys.Enter Then
             Select Case Len(txtcc2x.Text)
                 Case 0
@@ -355,7 +355,7 @@ Partial Public Class frmCom_ManCtaIva
         End If
     End Sub
 
-    Private Sub txtCc2x_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtCc2x_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCc2x.KeyPress
         Select Case e.KeyChar
             Case Chr(13), Chr(9), Chr(27)
                 e.Handled = True
@@ -366,13 +366,13 @@ Partial Public Class frmCom_ManCtaIva
         End Select
     End Sub
 
-    Private Sub txtCc2x_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtCc2x_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCc2x.GotFocus
         If Len(txtCc1x.Text) = 0 Then
             txtCc1x.Focus()
         End If
 
     End Sub
-    Private Sub txtCc3x_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtCc3x_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCc3x.TextChanged
         If Len(txtcc3x.Text) = txtcc3x.MaxLength Then
             strCtaContab = txtCc1x.Text & " " & txtcc2x.Text & " " & txtcc3x.Text
             strNomCta = "EXEC sp_NomSubSub " & PreparaStr(strCtaContab)
@@ -390,14 +390,14 @@ Partial Public Class frmCom_ManCtaIva
         End If
     End Sub
 
-    Private Sub txtCc3x_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtCc3x_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCc3x.KeyUp
         If e.KeyCode = Keys.Up Or e.KeyCode = Keys.Escape Then
             txtcc2x.Focus()
         End If
 
     End Sub
 
-    Private Sub txtCc3x_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtCc3x_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCc3x.KeyDown
         If e.KeyCode = Keys.Enter Then
             Select Case Len(txtcc3x.Text)
                 Case 0
@@ -423,7 +423,7 @@ Partial Public Class frmCom_ManCtaIva
         End If
     End Sub
 
-    Private Sub txtCc3x_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtCc3x_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCc3x.KeyPress
         Select Case e.KeyChar
             Case Chr(13), Chr(9), Chr(27)
                 e.Handled = True
@@ -434,7 +434,7 @@ Partial Public Class frmCom_ManCtaIva
         End Select
     End Sub
 
-    Private Sub txtCc3x_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtCc3x_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCc3x.GotFocus
         If Len(txtcc2x.Text) = 0 Then
             If Len(txtCc1x.Text) = 0 Then
                 txtCc1x.Focus()
@@ -456,7 +456,7 @@ Partial Public Class frmCom_ManCtaIva
         End If
 
     End Sub
-    Private Sub txtCc4x_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtCc4x_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCc4x.TextChanged
         If Len(txtcc4x.Text) = txtcc4x.MaxLength Then
             strCtaContab = txtCc1x.Text & " " & txtcc2x.Text & " " & txtcc3x.Text & " " & txtcc4x.Text
             strNomCta = "EXEC sp_NomSubSubSub " & PreparaStr(strCtaContab)
@@ -478,14 +478,14 @@ Partial Public Class frmCom_ManCtaIva
         End If
     End Sub
 
-    Private Sub txtCc4x_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtCc4x_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCc4x.KeyUp
         If e.KeyCode = Keys.Up Or e.KeyCode = Keys.Escape Then
             txtcc3x.Focus()
         End If
 
     End Sub
 
-    Private Sub txtCc4x_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtCc4x_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCc4x.KeyDown
         If e.KeyCode = Keys.Enter Then
             Select Case Len(txtcc4x.Text)
                 Case 0
@@ -510,7 +510,7 @@ Partial Public Class frmCom_ManCtaIva
         End If
     End Sub
 
-    Private Sub txtCc4x_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtCc4x_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCc4x.KeyPress
         Select Case e.KeyChar
             Case Chr(13), Chr(9), Chr(27)
                 e.Handled = True
@@ -523,7 +523,7 @@ Partial Public Class frmCom_ManCtaIva
         End Select
     End Sub
 
-    Private Sub txtCc4x_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtCc4x_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCc4x.GotFocus
         If Len(txtcc3x.Text) = 0 Then
             If Len(txtcc2x.Text) = 0 Then
                 If Len(txtCc1x.Text) = 0 Then
@@ -537,7 +537,7 @@ Partial Public Class frmCom_ManCtaIva
         End If
 
     End Sub
-    Private Sub txtCc1y_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtCc1y_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCc1y.TextChanged
         If Len(txtCc1y.Text) = txtCc1y.MaxLength Then
             ' The y row repeats the x row's lookups, using its own boxes.
             strCtaContab = txtCc1y.Text
@@ -556,7 +556,7 @@ Partial Public Class frmCom_ManCtaIva
         End If
     End Sub
 
-    Private Sub txtCc1y_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtCc1y_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCc1y.KeyDown
         If e.KeyCode = Keys.Enter Then
             If Len(txtCc1y.Text) = 4 Then
                 txtCc2y.Focus()
@@ -566,7 +566,7 @@ Partial Public Class frmCom_ManCtaIva
         End If
     End Sub
 
-    Private Sub txtCc1y_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtCc1y_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCc1y.KeyPress
         Select Case e.KeyChar
             Case Chr(13), Chr(9), Chr(27)
                 e.Handled = True
@@ -576,7 +576,7 @@ Partial Public Class frmCom_ManCtaIva
                 End If
         End Select
     End Sub
-    Private Sub txtCc2y_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtCc2y_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCc2y.TextChanged
         If Len(txtCc2y.Text) = txtCc2y.MaxLength Then
             strCtaContab = txtCc1y.Text & " " & txtCc2y.Text
             strNomCta = "EXEC sp_NomSub " & PreparaStr(strCtaContab)
@@ -594,7 +594,7 @@ Partial Public Class frmCom_ManCtaIva
         End If
     End Sub
 
-    Private Sub txtCc2y_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtCc2y_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCc2y.KeyDown
         If e.KeyCode = Keys.Enter Then
             Select Case Len(txtCc2y.Text)
                 Case 0
@@ -615,7 +615,7 @@ Partial Public Class frmCom_ManCtaIva
         End If
     End Sub
 
-    Private Sub txtCc2y_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtCc2y_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCc2y.KeyPress
         Select Case e.KeyChar
             Case Chr(13), Chr(9), Chr(27)
                 e.Handled = True
@@ -626,20 +626,20 @@ Partial Public Class frmCom_ManCtaIva
         End Select
     End Sub
 
-    Private Sub txtCc2y_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtCc2y_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCc2y.KeyUp
         If e.KeyCode = Keys.Up Or e.KeyCode = Keys.Escape Then
             txtCc1y.Focus()
         End If
 
     End Sub
 
-    Private Sub txtCc2y_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtCc2y_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCc2y.GotFocus
         If Len(txtCc1y.Text) = 0 Then
             txtCc1y.Focus()
         End If
 
     End Sub
-    Private Sub txtCc3y_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtCc3y_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCc3y.TextChanged
         If Len(txtCc3y.Text) = txtCc3y.MaxLength Then
             strCtaContab = txtCc1y.Text & " " & txtCc2y.Text & " " & txtCc3y.Text
             strNomCta = "EXEC sp_NomSubSub " & PreparaStr(strCtaContab)
@@ -659,7 +659,7 @@ Partial Public Class frmCom_ManCtaIva
         End If
     End Sub
 
-    Private Sub txtCc3y_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtCc3y_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCc3y.KeyDown
         If e.KeyCode = Keys.Enter Then
             Select Case Len(txtCc3y.Text)
                 Case 0
@@ -686,7 +686,7 @@ Partial Public Class frmCom_ManCtaIva
         End If
     End Sub
 
-    Private Sub txtCc3y_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtCc3y_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCc3y.KeyPress
         Select Case e.KeyChar
             Case Chr(13), Chr(9), Chr(27)
                 e.Handled = True
@@ -697,7 +697,7 @@ Partial Public Class frmCom_ManCtaIva
         End Select
     End Sub
 
-    Private Sub txtCc3y_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtCc3y_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCc3y.KeyUp
         If e.KeyCode = Keys.Up Or e.KeyCode = Keys.Escape Then
             txtCc2y.Focus()
         End If

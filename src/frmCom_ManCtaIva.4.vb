@@ -11,7 +11,7 @@ Partial Public Class frmCom_ManCtaIva
     ''' Focus is sent back to the first segment that still needs input, so segments are filled in
     ''' order. A second segment typed after an incomplete first one is cleared.
     ''' </summary>
-    Private Sub txtCc3y_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtCc3y_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCc3y.GotFocus
         If Len(txtCc2y.Text) = 0 Then
             If Len(txtCc1y.Text) = 0 Then
                 txtCc1y.Focus()
@@ -33,7 +33,7 @@ Partial Public Class frmCom_ManCtaIva
         End If
     End Sub
 
-    Private Sub txtCc4y_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtCc4y_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCc4y.TextChanged
         ' The lookup runs only once the segment is full. Clearing the text below raises this event
         ' again, but the length is then 0, so it does not loop.
         If Len(txtCc4y.Text) = txtCc4y.MaxLength Then
@@ -53,7 +53,7 @@ Partial Public Class frmCom_ManCtaIva
         End If
     End Sub
 
-    Private Sub txtCc4y_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtCc4y_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCc4y.KeyDown
         If e.KeyCode = Keys.Enter Then
             Select Case Len(txtCc4y.Text)
                 ' Enter on an empty fourth segment validates the key made of the first three
@@ -82,7 +82,7 @@ Partial Public Class frmCom_ManCtaIva
         End If
     End Sub
 
-    Private Sub txtCc4y_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtCc4y_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCc4y.KeyPress
         ' Return, Tab and Escape are swallowed as characters. Enter is acted on in KeyDown and
         ' Escape in KeyUp.
         If e.KeyChar = ChrW(Keys.Return) Or e.KeyChar = ChrW(Keys.Tab) Or e.KeyChar = ChrW(Keys.Escape) Then
@@ -94,7 +94,7 @@ Partial Public Class frmCom_ManCtaIva
         End If
     End Sub
 
-    Private Sub txtCc4y_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtCc4y_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCc4y.KeyUp
         ' Up or Escape moves back to the previous segment.
         If e.KeyCode = Keys.Up Or e.KeyCode = Keys.Escape Then
             txtCc3y.Focus()
@@ -105,7 +105,7 @@ Partial Public Class frmCom_ManCtaIva
     ''' Entering the fourth segment while the third is empty moves focus to the earliest empty
     ''' segment.
     ''' </summary>
-    Private Sub txtCc4y_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtCc4y_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCc4y.GotFocus
         If Len(txtCc3y.Text) = 0 Then
             If Len(txtCc2y.Text) = 0 Then
                 If Len(txtCc1y.Text) = 0 Then

@@ -225,7 +225,7 @@ Partial Public Class frmCom_ManCtaIva
     ''' Lets the user pick the a account from the catalogue, fills its four boxes and shows its
     ''' name.
     ''' </summary>
-    Private Sub mnuConCatCta4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConCatCta4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConCatCta4.Click
         Try
             Dim frmCatCta As New frmCom_CatCtaDesMay
             frmCatCta.ShowDialog()
@@ -436,7 +436,7 @@ Partial Public Class frmCom_ManCtaIva
     ''' <summary>
     ''' Same as the a picker, for the b boxes and lblDesb.
     ''' </summary>
-    Private Sub mnuConCatCta5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConCatCta5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConCatCta5.Click
         Try
             Dim frmCatCta As New frmCom_CatCtaDesMay
             frmCatCta.ShowDialog()

@@ -62,7 +62,7 @@ Partial Public Class frmCom_ManCtaIva
         End If
     End Sub
 
-    Private Sub ToolStripMenuItem1_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem1.Click
         Try
             Dim frm As New frmCom_CatCtaDesMay
             frm.ShowDialog()
@@ -236,13 +236,13 @@ Partial Public Class frmCom_ManCtaIva
     End Sub
 
 
-    Private Sub NuevoToolStripButton_Click(sender As Object, e As EventArgs)
+    Private Sub NuevoToolStripButton_Click(sender As Object, e As EventArgs) Handles NuevoToolStripButton.Click
         Proceso_Inicializar()
         Me.GuardarToolStripButton.Enabled = False
         Me.txtCc1.Focus()
     End Sub
 
-    Private Sub GuardarToolStripButton_Click(sender As Object, e As EventArgs)
+    Private Sub GuardarToolStripButton_Click(sender As Object, e As EventArgs) Handles GuardarToolStripButton.Click
         Try
             ' The parts are joined with spaces and trimmed, so blank lower boxes drop off the end.
             ' Example: "1105", "0001", "", "" gives "1105 0001".

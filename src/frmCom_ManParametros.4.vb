@@ -356,4 +356,201 @@ Partial Public Class frmCom_ManParametros
             cnnBDOpe.Dispose()
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Procedimiento para grabar y actualizar los parámetros: pasa la pantalla a las variables del
+    ''' módulo, arma modVecCom con las casillas (una posición por opción) y graba el renglón strClave
+    ''' de OpePrm. Tomado de frmCom_ManParametros2.Grabar_parametros, con los controles que sólo tiene
+    ''' esta pantalla (chkEnvWhat 171, chkFmtDes 172, chkEmp 173, teléfono y correo del remitente).
+    ''' </summary>
+    Private Sub Grabar_parametros()
+        modComent = txtTipIns.Text + txtIns.Text
+        modAlmCom = txtAlmCom.Text
+        modAlmVta = txtAlmVta.Text
+        ' Como en ManParametros2, una tasa en blanco o no numérica detiene la grabación aquí.
+        modTca = CType(txtTca.Text, Decimal)
+        mIva0 = CType(txtIva0.Text, Decimal)
+        mIva1 = CType(txtIva1.Text, Decimal)
+        mIva2 = CType(txtIva2.Text, Decimal)
+        mIva3 = CType(txtIva3.Text, Decimal)
+        modAdu = txtAdu.Text
+
+        ' Las posiciones que no se escriben aquí conservan su valor.
+        Mid(modVecCom, 1, 1) = If(chkForCve.Checked, "1", "0")
+        ' La posición 2 es el número de tabla de iva; vacía, conserva el valor anterior.
+        Mid(modVecCom, 2, 1) = txtTabIva.Text
+        Mid(modVecCom, 3, 1) = If(chkIva.Checked, "1", "0")
+        ' Moneda: radP (pesos) guarda "0", radD (dólares) "1".
+        Mid(modVecCom, 4, 1) = If(radP.Checked, "0", "1")
+        Mid(modVecCom, 5, 1) = If(chkAutIva.Checked, "1", "0")
+        Mid(modVecCom, 6, 1) = If(chkAutTca.Checked, "1", "0")
+        Mid(modVecCom, 7, 1) = If(chkAutMon.Checked, "1", "0")
+        Mid(modVecCom, 8, 1) = If(chkAutPco.Checked, "1", "0")
+        Mid(modVecCom, 9, 1) = If(chkExhFac.Checked, "1", "0")
+        Mid(modVecCom, 10, 1) = If(chkIntCnt.Checked, "1", "0")
+        Mid(modVecCom, 11, 1) = If(chkPed.Checked, "1", "0")
+        Mid(modVecCom, 15, 1) = If(chkFacZro.Checked, "1", "0")
+        Mid(modVecCom, 16, 1) = If(chkInsZro.Checked, "1", "0")
+        Mid(modVecCom, 21, 1) = If(chkSolImp.Checked, "1", "0")
+        Mid(modVecCom, 22, 1) = If(chkBorPol.Checked, "1", "0")
+        Mid(modVecCom, 23, 1) = If(chkExhExi.Checked, "1", "0")
+        Mid(modVecCom, 28, 1) = If(chkEnvMai.Checked, "1", "0")
+        Mid(modVecCom, 43, 1) = If(chkCancPol.Checked, "1", "0")
+        Mid(modVecCom, 44, 1) = If(chkRegPru.Checked, "1", "0")
+        Mid(modVecCom, 45, 1) = If(chkTabApl.Checked, "1", "0")
+        Mid(modVecCom, 46, 1) = If(chkDls.Checked, "1", "0")
+        Mid(modVecCom, 47, 1) = If(chkAltIns.Checked, "1", "0")
+        Mid(modVecCom, 48, 1) = If(chkPosb.Checked, "1", "0")
+        Mid(modVecCom, 50, 1) = If(chkAplCon.Checked, "1", "0")
+        Mid(modVecCom, 51, 1) = If(chkExhPol.Checked, "1", "0")
+        Mid(modVecCom, 52, 1) = If(chkImpPol.Checked, "1", "0")
+        Mid(modVecCom, 53, 1) = If(chkDescuento.Checked, "1", "0")
+        Mid(modVecCom, 55, 1) = If(chkCalc.Checked, "1", "0")
+        Mid(modVecCom, 58, 1) = If(chkCre.Checked, "1", "0")
+        Mid(modVecCom, 59, 1) = If(chkIntCxp.Checked, "1", "0")
+        Mid(modVecCom, 62, 1) = If(chkModCre.Checked, "1", "0")
+        Mid(modVecCom, 63, 1) = If(chkSie.Checked, "1", "0")
+        Mid(modVecCom, 64, 1) = If(chkDiot.Checked, "1", "0")
+        Mid(modVecCom, 71, 1) = If(chkPerModIva.Checked, "1", "0")
+        Mid(modVecCom, 72, 1) = If(chkCrePol.Checked, "1", "0")
+        Mid(modVecCom, 73, 1) = If(chkDscPro.Checked, "1", "0")
+        Mid(modVecCom, 74, 1) = If(chkTabApl2.Checked, "1", "0")
+        Mid(modVecCom, 76, 1) = If(chkTabApl3.Checked, "1", "0")
+        Mid(modVecCom, 77, 1) = If(chkModTxt.Checked, "1", "0")
+        Mid(modVecCom, 92, 1) = If(chkRepEsp.Checked, "1", "0")
+        Mid(modVecCom, 94, 1) = If(chkNoValImpFolFis.Checked, "1", "0")
+        Mid(modVecCom, 95, 1) = If(chkIncTodGpo.Checked, "1", "0")
+        Mid(modVecCom, 96, 1) = If(chkTipFac.Checked, "1", "0")
+        Mid(modVecCom, 98, 1) = If(chkNoFecEST.Checked, "1", "0")
+        Mid(modVecCom, 108, 1) = If(chkGrabDocSvrCorpCxp.Checked, "1", "0")
+        Mid(modVecCom, 121, 1) = If(chkReFolFis.Checked, "1", "0")
+        Mid(modVecCom, 134, 1) = If(chkNoUpc.Checked, "1", "0")
+        Mid(modVecCom, 146, 1) = If(chkHabRem.Checked, "1", "0")
+        Mid(modVecCom, 148, 1) = If(chkEnviar.Checked, "1", "0")
+        Mid(modVecCom, 168, 1) = If(chkConsIns.Checked, "1", "0")
+        Mid(modVecCom, 169, 1) = If(chkNoIniCom.Checked, "1", "0")
+        Mid(modVecCom, 170, 1) = If(chkNoRes.Checked, "1", "0")
+        Mid(modVecCom, 171, 1) = If(chkEnvWhat.Checked, "1", "0")
+        Mid(modVecCom, 172, 1) = If(chkFmtDes.Checked, "1", "0")
+        Mid(modVecCom, 173, 1) = If(chkEmp.Checked, "1", "0")
+
+        modDias = cmbDias.SelectedItem.ToString()
+        mTipFac = cmbTipoFac.SelectedIndex.ToString()
+
+        Try
+            mdecPorRetIsr = CType(txtIsrRet.Text, Decimal)
+        Catch ex As Exception
+            mdecPorRetIsr = 0
+        End Try
+        Try
+            mdecPorRetIva = CType(txtIvaRet.Text, Decimal)
+        Catch ex As Exception
+            mdecPorRetIva = 0
+        End Try
+
+        mCveIdeCli = txtIdeCli.Text
+        mCveIdePrv = txtIdePrv.Text
+
+        Try
+            mdecPorDes = CType(txtPorDes.Text, Decimal)
+        Catch ex As Exception
+            mdecPorDes = 100
+        End Try
+        Try
+            mdecPorRecRes = CType(txtPorRecRes.Text, Decimal)
+        Catch ex As Exception
+            mdecPorRecRes = 4
+        End Try
+        Try
+            mdecPorFle = CType(txtPorFle.Text, Decimal)
+        Catch ex As Exception
+            mdecPorFle = 4
+        End Try
+        Try
+            mdecPorOut = CType(txtPorOut.Text, Decimal)
+        Catch ex As Exception
+            mdecPorOut = 6
+        End Try
+        Try
+            mdecPorRetIsrResico = CType(txtPorRetIsr.Text, Decimal)
+        Catch ex As Exception
+            mdecPorRetIsrResico = 1.25D
+        End Try
+
+        ' El nombre comercial ocupa las posiciones 10 a 89 de strVecVarios, rellenado a 80.
+        Try
+            mNombreComercial = txtNomCom.Text.Trim()
+            mNombreComercial = mNombreComercial + StrDup(80 - Len(mNombreComercial), " ")
+        Catch ex As Exception
+            mNombreComercial = StrDup(80, " ")
+        End Try
+        Try
+            Mid(strVecVarios, 10, 80) = mNombreComercial
+        Catch ex As Exception
+
+        End Try
+
+        mstrIdSuc = txtIdSuc.Text.Trim()
+        mstrLicSvrCorpCxp = txtLicSvrCorpCxp.Text.Trim()
+        mstrUrlSvrCorpCxp = txtUrlSvrCorpCxp.Text.Trim()
+        mTelRem = txtTelRem.Text.Trim()
+        mEmaRem = txtEma.Text.Trim()
+
+        Try
+            cnnBDOpe.ConnectionString = modstrcnnBDOpe
+            cnnBDOpe.Open()
+            strPrm = "UPDATE OpePrm SET OpePrm_Alc = @Alc, OpePrm_Alv = @Alv, OpePrm_Tca = @Tca, OpePrm_Adu = @Adu" & _
+                ", OpePrm_TipPol = @TipPol, OpePrm_VecCom = @VecCom, OpePrm_VecFac = @VecFac, OpePrm_Coment = @Coment" & _
+                ", OpePrm_Sug = @Sug, OpePrm_TipFac = @TipFac, OpePrm_RetIsr = @RetIsr, OpePrm_RetIva = @RetIva" & _
+                ", OpePrm_IdeCli = @IdeCli, OpePrm_IdePrv = @IdePrv, OpePrm_PorcDesp = @PorcDesp, OpePrm_PorcRecRes = @PorcRecRes" & _
+                ", OpePrm_PorcFlet = @PorcFlet, OpePrm_PrmVarios = @PrmVarios, OpePrm_IdSuc = @IdSuc, OpePrm_UrlSvrCxp = @UrlSvrCxp" & _
+                ", OpePrm_LicSvrCxp = @LicSvrCxp, OpePrm_PorOut = @PorOut, OpePrm_PorRetIsr = @PorRetIsr" & _
+                ", OpePrm_Iva0 = @Iva0, OpePrm_Iva1 = @Iva1, OpePrm_Iva2 = @Iva2, OpePrm_Iva3 = @Iva3" & _
+                ", OpePrm_TelRem = @TelRem, OpePrm_EmaRem = @EmaRem WHERE OpePrm_Cve = @Cve"
+            cmdDatos = New SqlCommand(strPrm, cnnBDOpe)
+            With cmdDatos.Parameters
+                .AddWithValue("@Alc", ParametroStr(modAlmCom))
+                .AddWithValue("@Alv", ParametroStr(modAlmVta))
+                .AddWithValue("@Tca", modTca)
+                .AddWithValue("@Adu", ParametroStr(modAdu))
+                .AddWithValue("@TipPol", ParametroStr(modTipo))
+                .AddWithValue("@VecCom", ParametroStr(modVecCom))
+                .AddWithValue("@VecFac", ParametroStr(modVecFac))
+                .AddWithValue("@Coment", ParametroStr(modComent))
+                .AddWithValue("@Sug", ParametroStr(modDias))
+                .AddWithValue("@TipFac", ParametroStr(mTipFac))
+                .AddWithValue("@RetIsr", mdecPorRetIsr)
+                .AddWithValue("@RetIva", mdecPorRetIva)
+                .AddWithValue("@IdeCli", ParametroStr(mCveIdeCli))
+                .AddWithValue("@IdePrv", ParametroStr(mCveIdePrv))
+                .AddWithValue("@PorcDesp", mdecPorDes)
+                .AddWithValue("@PorcRecRes", mdecPorRecRes)
+                .AddWithValue("@PorcFlet", mdecPorFle)
+                .AddWithValue("@PrmVarios", strVecVarios)
+                .AddWithValue("@IdSuc", ParametroStr(mstrIdSuc))
+                .AddWithValue("@UrlSvrCxp", ParametroStr(mstrUrlSvrCorpCxp))
+                .AddWithValue("@LicSvrCxp", ParametroStr(mstrLicSvrCorpCxp))
+                .AddWithValue("@PorOut", mdecPorOut)
+                .AddWithValue("@PorRetIsr", mdecPorRetIsrResico)
+                .AddWithValue("@Iva0", mIva0)
+                .AddWithValue("@Iva1", mIva1)
+                .AddWithValue("@Iva2", mIva2)
+                .AddWithValue("@Iva3", mIva3)
+                .AddWithValue("@TelRem", ParametroStr(mTelRem))
+                .AddWithValue("@EmaRem", ParametroStr(mEmaRem))
+                .AddWithValue("@Cve", strClave)
+            End With
+            cmdDatos.ExecuteNonQuery()
+        Catch ex As Exception
+            MessageBox.Show("Error al actualizar datos: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If cmdDatos IsNot Nothing Then
+                cmdDatos.Dispose()
+            End If
+            cnnBDOpe.Close()
+            cnnBDOpe.Dispose()
+        End Try
+        Exhibe_parametros()
+        Beep()
+    End Sub
 End Class

@@ -108,7 +108,7 @@ Partial Public Class frmCom_ManParametros
 
     Private Function ParametroStr(ByVal strValor As String) As Object
         If strValor.Trim = "" Then
-            Return DBNull.Value
+            Return System.DBNull.Value
         End If
 
         Return strValor.Trim

@@ -190,7 +190,7 @@ Partial Public Class frmCom_MenuPrincipal
         End Try
     End Sub
 
-    Private Sub PictureBox2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles picNet.Click
         ' The Cxp and Cnt databases show the servers read by Leer_Instancias. The others show
         ' modSvrSql. The first two are blank until Leer_Instancias has read them.
         MessageBox.Show(modstrBDPdv & "  " & "-" & "  " & modSvrSql & vbCr &

@@ -43,7 +43,7 @@ Partial Public Class frmCom_MenuPrincipal
         Solicita.ShowDialog()
         Cursor.Current = Cursors.Default
     End Sub
-    Private Sub Registrar_Compras()
+    Private Sub Registrar_Compras() Handles ComprasToolStripButton.Click
         Cursor.Current = Cursors.WaitCursor
         ' Parameters are reread only when position 120 of modVecCom holds "1".
         If Mid(modVecCom, 120, 1) = "1" Then

@@ -13,6 +13,8 @@ Partial Public Class frmCom_MenuPrincipal
 
     Public Sub New()
         InitializeComponent()
+        ' MainMenu1 está vacío (el menú es MenuStrip1); con él, bajo Mono, la forma truena si se cierra en su Load.
+        Me.Menu = Nothing
         cnnBDSEG = New SqlConnection : cnnBDOpe = New SqlConnection : cnnBDPdv = New SqlConnection
         cnnBDDot = New SqlConnection : cnnBDCxp = New SqlConnection : cnnBDCnt = New SqlConnection
         cnnBDAut = New SqlConnection
@@ -32,6 +34,10 @@ Partial Public Class frmCom_MenuPrincipal
         Leer_Licencia_SSkey()
         Define_conexion()
         If modSvrSql = vbNullString Then Exit Sub
+        frmMsgConecSql = New frmCom_MsgConectSql
+        frmMsgConecSql.Show("Conectando a servidor SQL")
+        Verifica_Version()
+        Validar_CarpetaDocTrf()
 
         ' Usuario
         Verifica_Usr()
@@ -85,6 +91,7 @@ Partial Public Class frmCom_MenuPrincipal
         sbaPrincipal.Panels(6).Text = modLicPc
         intIr = 1 : intJr = 1 : intSegundos = 30
         Timer2.Enabled = True
+        frmMsgConecSql.Close()
     End Sub
 
     Dim claExhibeLogo As claseExhibeLogo

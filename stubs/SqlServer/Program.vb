@@ -7,6 +7,14 @@ Module Program
         Dim data = Path.GetFullPath(If(args.Length > 1, args(1), "data"))
         Dim scripts = Path.GetFullPath(If(args.Length > 2, args(2), "scripts"))
         Directory.CreateDirectory(data)
+        ' Optional 4th argument: the id of a process (a test run) whose end also ends the stand-in.
+        If args.Length > 3 Then
+            Dim padre = Process.GetProcessById(CInt(args(3)))
+            Call New Threading.Thread(Sub()
+                                          padre.WaitForExit()
+                                          Environment.Exit(0)
+                                      End Sub) With {.IsBackground = True}.Start()
+        End If
         Dim cats As New Catalogs With {.DataDir = data, .ScriptDir = scripts}
         Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, port)
         l.Start(200)

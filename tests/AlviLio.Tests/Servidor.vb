@@ -32,14 +32,13 @@ Public Module Servidor
         Directory.CreateDirectory(datos) : Directory.CreateDirectory(plantillas)
         Dim dll = Directory.GetFiles(Path.Combine(Raiz, "stubs", "SqlServer", "bin"), "SqlServer.dll", SearchOption.AllDirectories).
             OrderByDescending(Function(f) File.GetLastWriteTime(f)).First()
-        Dim inicio As New ProcessStartInfo("dotnet", """" & dll & """ " & Puerto & " """ & datos & """ """ & Path.Combine(Raiz, "src", "BD") & """") With {
+        Dim inicio As New ProcessStartInfo("dotnet", """" & dll & """ " & Puerto & " """ & datos & """ """ & Path.Combine(Raiz, "src", "BD") & """ " & Process.GetCurrentProcess.Id) With {
             .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
         proceso = Process.Start(inicio)
         AddHandler proceso.ErrorDataReceived, Sub(s, e) Return
         proceso.BeginErrorReadLine()
         While Not proceso.StandardOutput.ReadLine().StartsWith("listening")
         End While
-        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() If Not proceso.HasExited Then proceso.Kill()
         Conectar()
         For Each bd In Catalogos
             Using cnn As New SqlConnection(Cadena(bd))
