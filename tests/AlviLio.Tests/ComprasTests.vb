@@ -334,6 +334,8 @@ Public Class ComprasTests
     <Fact>
     Public Sub Imprimir_manda_la_factura_capturada_al_visor_con_sus_renglones_y_parametros()
         Sembrar(9)
+        ' La carpeta de los PDF, como la deja Validar_CarpetaDocTrf al arrancar el menú.
+        Directory.CreateDirectory(Mid(CurDir(), 1, 2) & "\SierraDocs\Compras\" & Today.Year)
         Dim rep As ReportDocument = Nothing
         Dim d As New Dialogos
         d.Al(Of frmCom_ImpReportes)(Sub(r) rep = CType(r.CrystalReportViewer1.ReportSource, ReportDocument))
