@@ -88,12 +88,12 @@ Partial Public Class frmCom_ManModCom
             ' strClave is copied only after the update, so Borrar_Cdx gets the key as it stands
             ' after Actualiza_DatosCnt, which is "" if that update failed.
             strClave = strClavePol
-            ' The old lines for the key are deleted before Grabar_CdxCnt runs, and the two calls
+            ' The old lines for the key are deleted before Grabar_CdxCnt2 runs, and the two calls
             ' must stay in that order. bolPol is not set in this method, so its value at this
             ' point decides whether the lines are rebuilt at all.
             If bolPol = True Then
                 Borrar_Cdx()
-                Grabar_CdxCnt()
+                Grabar_CdxCnt2()   ' Con folio fiscal, RFC y tipo de cambio de cada renglón, como la póliza nueva.
             End If
         Catch exc As Exception
             MessageBox.Show(exc.Message.ToString)

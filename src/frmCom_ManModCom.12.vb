@@ -398,6 +398,7 @@ Partial Public Class frmCom_ManModCom
                     ' on the same fill would divide again.
                     dr1("aUni") = dr1("aUni") / decTca
                     dr1("aExt") = dr1("aUni") * dr1("aCan")
+                    dr1("aIva") = dr1("aIva") / decTca
                 Catch ex As Exception
                     MessageBox.Show(ex.Message.ToString)
                 End Try

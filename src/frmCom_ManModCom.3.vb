@@ -100,7 +100,7 @@ Partial Public Class frmCom_ManModCom
     End Sub
 
     ''' <summary>
-    ''' Conversión de dólares a pesos: el unitario de cada renglón de la grid por el tipo de cambio
+    ''' Conversión de dólares a pesos: unitario e iva de cada renglón de la grid por el tipo de cambio
     ''' de la factura (Convierte_a_Dolares2 lo dividió al leerla).
     ''' </summary>
     Private Sub Convierte_a_Pesos()
@@ -109,6 +109,7 @@ Partial Public Class frmCom_ManModCom
             Try
                 strClaveIns = davCdx(intI)("aIns").ToString
                 davCdx(intI)("aUni") = davCdx(intI)("aUni") * decTca
+                davCdx(intI)("aIva") = davCdx(intI)("aIva") * decTca
             Catch ex As Exception
                 MessageBox.Show(ex.Message.ToString)
             End Try
