@@ -207,6 +207,8 @@ Partial Public Class frmCom_ManBorFac
     ''' </summary>
     Private Sub Proceso_borrar()
 
+        ' A filter or period with no match lists nothing; the invoice still shown is not listed.
+        If davDoc.Count = 0 Then Exit Sub
         If mIntCnt = "1" Then
             ' The invoice month picks one character of modVecAud, for example a March invoice
             ' checks position 3.

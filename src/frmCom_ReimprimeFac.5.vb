@@ -460,8 +460,9 @@ Partial Public Class frmCom_ReimprimeFac
         End Try
         Leer_Folio()
         ' The folio range is reserved and saved before any label is built, so each label below
-        ' takes the next number from intFol.
-        intFol2 = intFol + intCan
+        ' takes the next number from intFol. lblEti holds the invoice's quantity, one label each
+        ' (intCan is only set per line further down).
+        intFol2 = intFol + CInt(Val(lblEti.Text))
         Actualizar_Folio()
         Select Case mEti
             Case 0
@@ -646,7 +647,8 @@ Partial Public Class frmCom_ReimprimeFac
 #End Region
 #Region " Botones de la barra "
     Private Sub ImprimirToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImprimirToolStripButton.Click
-        ' Reimprime la compra seleccionada
+        ' Reimprime la compra seleccionada (ninguna si el filtro no lista nada)
+        If davDoc.Count = 0 Then Exit Sub
         Cursor.Current = Cursors.WaitCursor
         Exhibe_Factura()
         Select Case modCc

@@ -346,8 +346,9 @@ Partial Public Class frmCom_ReimprimeFac
 
         Catch
         Finally
-            br.Close()
-            fs.Close()
+            ' Neither image may exist (no QR file and no fallback): nothing was opened then.
+            br?.Close()
+            fs?.Close()
         End Try
     End Sub
 

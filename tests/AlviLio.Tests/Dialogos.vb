@@ -36,7 +36,8 @@ Public Class Dialogos
             If nueva Then Mensajes.Add(f.Text & ": " & If(campo Is Nothing, "", CStr(campo.GetValue(f))))
             f.DialogResult = Respuesta
         ElseIf nueva AndAlso manejadores.ContainsKey(f.GetType) Then
-            manejadores(f.GetType)(f)
+            ' Con su propio reloj: el de Mono no da otro tic mientras corre este, y el manejador puede abrir otro diálogo.
+            Ejecutar(Sub() manejadores(f.GetType)(f))
             If f.Visible Then f.Close()
         Else
             If nueva Then Mensajes.Add(f.GetType.Name)
