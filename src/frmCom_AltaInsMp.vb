@@ -4,7 +4,8 @@
 ''' programa: descripción, unidad, unidad y factor de empaque, tablas de IVA e IEPS, grupo, tipo,
 ''' selecciones (vector OpeIns_Sel: posición = clave de OpeSel), código UPC, claves del SAT, cuenta
 ''' predial, pedimento y la marca recupera/reserva (posición 100 de OpeIns_Vec). El costo lo
-''' mantiene frmCom_AltaInsMpCto (posición 47 de modVecCom); aquí un alta deja el costo en cero.
+''' mantiene frmCom_AltaInsMpCto (posición 47 de modVecCom), que hereda esta forma y llena los
+''' ganchos de la región Costo; aquí un alta deja el costo en cero y un cambio no lo toca.
 ''' </summary>
 Public Class frmCom_AltaInsMp
 
@@ -82,7 +83,7 @@ Public Class frmCom_AltaInsMp
         Try
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
             cnnBDOpe.Open()
-            cmdOpe = New SqlCommand("SELECT OpeIns_Des, OpeIns_Uco, OpeIns_Uem, OpeIns_Emp, OpeIns_Iva, OpeIns_Ies, OpeIns_Gpo, OpeIns_Upc, OpeIns_CatSat, OpeIns_UniSat, OpeIns_CtaPredial, OpeIns_Ped, OpeIns_Sel, OpeIns_Vec FROM OpeIns WHERE OpeIns_Cve = @Cve", cnnBDOpe)
+            cmdOpe = New SqlCommand("SELECT OpeIns_Des, OpeIns_Uco, OpeIns_Uem, OpeIns_Emp, OpeIns_Iva, OpeIns_Ies, OpeIns_Gpo, OpeIns_Upc, OpeIns_CatSat, OpeIns_UniSat, OpeIns_CtaPredial, OpeIns_Ped, OpeIns_Sel, OpeIns_Vec, OpeIns_Pco, OpeIns_Cdl, OpeIns_Fec FROM OpeIns WHERE OpeIns_Cve = @Cve", cnnBDOpe)
             cmdOpe.Parameters.AddWithValue("@Cve", Clave_Insumo())
             darOpe = cmdOpe.ExecuteReader
             If darOpe.Read Then
@@ -95,6 +96,7 @@ Public Class frmCom_AltaInsMp
                 txtUniSat.Text = darOpe(9).ToString.Trim : txtCtaPredial.Text = darOpe(10).ToString.Trim
                 txtPed.Text = darOpe(11).ToString.Trim
                 strVecSel = darOpe(12).ToString.Trim : strVec = darOpe(13).ToString.Trim
+                Mostrar_Costo(darOpe)
                 bolExisteIns = True
             End If
         Catch ex As Exception
@@ -162,19 +164,29 @@ Public Class frmCom_AltaInsMp
         Mid(strVec, 100, 1) = If(chkRecRes.Checked, "1", "0")
 
         Try
-            Dim prmDatos() As SqlParameter = {New SqlParameter("@Cve", Clave_Insumo()), New SqlParameter("@Des", txtDes.Text.Trim), _
+            ' El costo que captura la forma va en sus columnas (@Pco en OpeIns_Pco, …).
+            Dim prmCto() As SqlParameter = Datos_Costo()
+            If prmCto Is Nothing Then Exit Sub
+            Dim strSet As String = "", strCol As String = "", strVal As String = ""
+            For Each prm As SqlParameter In prmCto
+                strSet &= ", OpeIns_" & Mid(prm.ParameterName, 2) & " = " & prm.ParameterName
+                strCol &= ", OpeIns_" & Mid(prm.ParameterName, 2) : strVal &= ", " & prm.ParameterName
+            Next
+            ' Sin costo capturado, un alta lo deja en cero y un cambio no lo toca.
+            If prmCto.Length = 0 Then strCol = ", OpeIns_Pco, OpeIns_Cdl" : strVal = ", 0, 0"
+            Dim prmDatos() As SqlParameter = New SqlParameter() {New SqlParameter("@Cve", Clave_Insumo()), New SqlParameter("@Des", txtDes.Text.Trim), _
                 New SqlParameter("@Uco", Valor(txtUco.Text)), New SqlParameter("@Uem", Valor(txtUem.Text)), _
                 New SqlParameter("@Emp", CDec(txtEmp.Text)), New SqlParameter("@Iva", Valor(Clave_Combo(cmbIva.Text))), _
                 New SqlParameter("@Ies", Valor(Clave_Combo(cmbIes.Text))), New SqlParameter("@Gpo", Valor(Clave_Combo(cmbGpo.Text))), _
                 New SqlParameter("@Tip", Clave_Combo(cmbTip.Text)), New SqlParameter("@Upc", Valor(txtUpc.Text)), _
                 New SqlParameter("@CatSat", Valor(txtCatSat.Text)), New SqlParameter("@UniSat", Valor(txtUniSat.Text)), _
                 New SqlParameter("@CtaPredial", Valor(txtCtaPredial.Text)), New SqlParameter("@Ped", Valor(txtPed.Text)), _
-                New SqlParameter("@Sel", strVecSel), New SqlParameter("@Vec", strVec)}
+                New SqlParameter("@Sel", strVecSel), New SqlParameter("@Vec", strVec)}.Concat(prmCto).ToArray
             If bolExisteIns Then
-                Ejecuta("UPDATE OpeIns SET OpeIns_Des = @Des, OpeIns_Uco = @Uco, OpeIns_Uem = @Uem, OpeIns_Emp = @Emp, OpeIns_Iva = @Iva, OpeIns_Ies = @Ies, OpeIns_Gpo = @Gpo, OpeIns_Tip = @Tip, OpeIns_Upc = @Upc, OpeIns_CatSat = @CatSat, OpeIns_UniSat = @UniSat, OpeIns_CtaPredial = @CtaPredial, OpeIns_Ped = @Ped, OpeIns_Sel = @Sel, OpeIns_Vec = @Vec WHERE OpeIns_Cve = @Cve", prmDatos)
+                Ejecuta("UPDATE OpeIns SET OpeIns_Des = @Des, OpeIns_Uco = @Uco, OpeIns_Uem = @Uem, OpeIns_Emp = @Emp, OpeIns_Iva = @Iva, OpeIns_Ies = @Ies, OpeIns_Gpo = @Gpo, OpeIns_Tip = @Tip, OpeIns_Upc = @Upc, OpeIns_CatSat = @CatSat, OpeIns_UniSat = @UniSat, OpeIns_CtaPredial = @CtaPredial, OpeIns_Ped = @Ped, OpeIns_Sel = @Sel, OpeIns_Vec = @Vec" & strSet & " WHERE OpeIns_Cve = @Cve", prmDatos)
                 strTipo = "M" : strActividad = "Modificación: "
             Else
-                Ejecuta("INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Uem, OpeIns_Emp, OpeIns_Iva, OpeIns_Ies, OpeIns_Gpo, OpeIns_Tip, OpeIns_Upc, OpeIns_CatSat, OpeIns_UniSat, OpeIns_CtaPredial, OpeIns_Ped, OpeIns_Sel, OpeIns_Vec, OpeIns_Pco, OpeIns_Cdl) VALUES (@Cve, @Des, @Uco, @Uem, @Emp, @Iva, @Ies, @Gpo, @Tip, @Upc, @CatSat, @UniSat, @CtaPredial, @Ped, @Sel, @Vec, 0, 0)", prmDatos)
+                Ejecuta("INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Uem, OpeIns_Emp, OpeIns_Iva, OpeIns_Ies, OpeIns_Gpo, OpeIns_Tip, OpeIns_Upc, OpeIns_CatSat, OpeIns_UniSat, OpeIns_CtaPredial, OpeIns_Ped, OpeIns_Sel, OpeIns_Vec" & strCol & ") VALUES (@Cve, @Des, @Uco, @Uem, @Emp, @Iva, @Ies, @Gpo, @Tip, @Upc, @CatSat, @UniSat, @CtaPredial, @Ped, @Sel, @Vec" & strVal & ")", prmDatos)
                 strTipo = "A" : strActividad = "Alta: "
             End If
             strActividad &= "Insumo, " & Clave_Insumo() & ", " & txtDes.Text.Trim
@@ -218,7 +230,7 @@ Public Class frmCom_AltaInsMp
         chkRecRes.Checked = False
         txtIns.Text = "" : ErrorProv.SetError(txtIns, "")
         bolExisteIns = False
-        cmbTip.Enabled = True : txtIns.Enabled = True : fraDat.Enabled = False
+        cmbTip.Enabled = True : txtIns.Enabled = True : fraDat.Enabled = False : Habilitar_Costo(False)
         GuardarToolStripButton.Enabled = False : BorrarToolStripButton.Enabled = False
         If cmbTip.SelectedIndex < 0 And cmbTip.Items.Count > 0 Then cmbTip.SelectedIndex = 0
         txtIns.Focus()
@@ -234,14 +246,35 @@ Public Class frmCom_AltaInsMp
         ErrorProv.SetError(txtIns, "")
         txtIns.Text = StrDup(5 - Len(txtIns.Text), "0") & txtIns.Text
         Leer_Insumo()
-        cmbTip.Enabled = False : txtIns.Enabled = False : fraDat.Enabled = True
+        cmbTip.Enabled = False : txtIns.Enabled = False : fraDat.Enabled = True : Habilitar_Costo(True)
         GuardarToolStripButton.Enabled = True : BorrarToolStripButton.Enabled = bolExisteIns
         txtDes.Focus()
     End Sub
 #End Region
 
+#Region "Costo"
+    ' Ganchos que llena frmCom_AltaInsMpCto (costo unitario, en dólares y su fecha); aquí no hacen nada.
+
+    ''' <summary>Muestra el costo del insumo leído (columnas 14 a 16: OpeIns_Pco, OpeIns_Cdl, OpeIns_Fec).</summary>
+    Protected Overridable Sub Mostrar_Costo(ByVal darIns As SqlDataReader)
+    End Sub
+
+    ''' <summary>Con la clave leída habilita la captura del costo (True); al cancelar la limpia y deshabilita (False).</summary>
+    Protected Overridable Sub Habilitar_Costo(ByVal bolHabilitar As Boolean)
+    End Sub
+
+    ''' <summary>
+    ''' Parámetros del costo capturado (@Pco graba OpeIns_Pco, …), o Nothing si no es válido (la forma ya
+    ''' marcó el error y no se graba). Aquí ninguno.
+    ''' </summary>
+    Protected Overridable Function Datos_Costo() As SqlParameter()
+        Return New SqlParameter() {}
+    End Function
+#End Region
+
 #Region "Eventos"
-    Private Sub txtIns_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtIns.KeyDown
+    ' Protected para que la reflexión lo encuentre también en frmCom_AltaInsMpCto (las pruebas lo llaman así).
+    Protected Sub txtIns_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtIns.KeyDown
         If e.KeyCode = Keys.Enter Then Proceso_clave()
     End Sub
 
