@@ -19,11 +19,41 @@ Public Class Dialogos
     End Function
 
     Public Sub Ejecutar(accion As Action)
-        Using reloj As New Timer With {.Interval = 30}
-            AddHandler reloj.Tick, Sub() Atender()
-            reloj.Start()
-            accion()
-        End Using
+        Threading.Interlocked.Increment(enCurso)
+        Try
+            Using reloj As New Timer With {.Interval = 30}
+                AddHandler reloj.Tick, Sub() Atender()
+                reloj.Start()
+                accion()
+            End Using
+        Finally
+            Threading.Interlocked.Decrement(enCurso)
+        End Try
+    End Sub
+
+    Private Shared enCurso As Integer
+    Private Shared guardia As Threading.Timer
+    Private Shared ReadOnly vistas As New HashSet(Of Form)
+
+    ''' <summary>
+    ''' Red de seguridad para lo que corre fuera de Ejecutar: un diálogo modal que sigue abierto en dos
+    ''' revisiones seguidas (un error que la prueba no esperaba) se cierra desde su propio hilo, para que
+    ''' la prueba siga y falle en vez de esperar a un usuario.
+    ''' </summary>
+    Public Shared Sub Vigilar()
+        If guardia Is Nothing Then guardia = New Threading.Timer(AddressOf Revisar, Nothing, 3000, 3000)
+    End Sub
+
+    Private Shared Sub Revisar(estado As Object)
+        Try
+            Dim abiertas = If(enCurso > 0, New List(Of Form), Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible).ToList)
+            For Each f In abiertas.Where(Function(x) vistas.Contains(x))
+                f.BeginInvoke(New MethodInvoker(Sub() If f.GetType.Name = "MessageBoxForm" Then f.DialogResult = DialogResult.Cancel Else f.Close()))
+            Next
+            vistas.Clear() : vistas.UnionWith(abiertas)
+        Catch ex As InvalidOperationException
+            ' La lista de formas cambió mientras se leía: se revisa en la siguiente vuelta.
+        End Try
     End Sub
 
     Private Sub Atender()

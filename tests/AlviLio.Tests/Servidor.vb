@@ -4,17 +4,17 @@ Imports System.Net.Sockets
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Arranca una sola vez el sustituto de SQL Server (stubs/SqlServer) en un puerto libre con una carpeta
-''' de datos nueva y deja en Module1 la conexión que arman Define_conexion y la carga del menú detrás de
-''' la licencia. Reiniciar devuelve las bases a como las crean los scripts de src/BD.
+''' Arranca el sustituto de SQL Server (stubs/SqlServer) en un puerto libre con una carpeta de datos nueva
+''' y deja en Module1 la conexión que arman Define_conexion y la carga del menú detrás de la licencia.
+''' Reiniciar lo vuelve a arrancar con otra carpeta vacía: cada base nace de su script de src/BD al
+''' abrirla, sin tocar archivos de una base que un servidor tenga abierta.
 ''' </summary>
 Public Module Servidor
 
     Public ReadOnly Raiz As String = BuscarRaiz()
     Public Puerto As Integer
     Private proceso As Process
-    Private datos, plantillas As String
-    Private ReadOnly Catalogos() As String = {"BDSeg", "BDOpe", "BDPdv", "BDDot", "BDCnt_000999_2024", "BDCxp_000999_2024"}
+    Private datos As String
 
     Private Function BuscarRaiz() As String
         Dim dir = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
@@ -25,29 +25,28 @@ Public Module Servidor
     End Function
 
     Private Sub Iniciar()
+        If proceso IsNot Nothing Then
+            If Not proceso.HasExited Then proceso.Kill()
+            proceso.WaitForExit()
+            Directory.Delete(datos, True)
+        End If
         Dim libre As New TcpListener(IPAddress.Loopback, 0)
         libre.Start() : Puerto = CType(libre.LocalEndpoint, IPEndPoint).Port : libre.Stop()
-        Dim temp = Path.Combine(Path.GetTempPath(), "alvilio-" & Guid.NewGuid.ToString("N"))
-        datos = Path.Combine(temp, "datos") : plantillas = Path.Combine(temp, "plantillas")
-        Directory.CreateDirectory(datos) : Directory.CreateDirectory(plantillas)
+        datos = Path.Combine(Path.GetTempPath(), "alvilio-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(datos)
         Dim dll = Directory.GetFiles(Path.Combine(Raiz, "stubs", "SqlServer", "bin"), "SqlServer.dll", SearchOption.AllDirectories).
             OrderByDescending(Function(f) File.GetLastWriteTime(f)).First()
         Dim inicio As New ProcessStartInfo("dotnet", """" & dll & """ " & Puerto & " """ & datos & """ """ & Path.Combine(Raiz, "src", "BD") & """ " & Process.GetCurrentProcess.Id) With {
             .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
         proceso = Process.Start(inicio)
-        AddHandler proceso.ErrorDataReceived, Sub(s, e) Return
+        Dim errores As New Text.StringBuilder
+        AddHandler proceso.ErrorDataReceived, Sub(s, e) errores.AppendLine(e.Data)
         proceso.BeginErrorReadLine()
-        While Not proceso.StandardOutput.ReadLine().StartsWith("listening")
-        End While
-        Conectar()
-        For Each bd In Catalogos
-            Using cnn As New SqlConnection(Cadena(bd))
-                cnn.Open()
-            End Using
-        Next
-        For Each f In Directory.GetFiles(datos, "*.db")
-            File.Copy(f, Path.Combine(plantillas, Path.GetFileName(f)))
-        Next
+        Dim linea As String
+        Do
+            linea = proceso.StandardOutput.ReadLine()
+            If linea Is Nothing Then Throw New InvalidOperationException("El sustituto de SQL Server no arrancó: " & errores.ToString)
+        Loop Until linea.StartsWith("listening")
     End Sub
 
     Public Function Cadena(bd As String) As String
@@ -56,6 +55,7 @@ Public Module Servidor
 
     ''' <summary>Las cadenas de conexión y el usuario, como quedan después del acceso y el año 2024.</summary>
     Public Sub Conectar()
+        Dialogos.Vigilar()
         If proceso Is Nothing Then Iniciar()
         modSvrSql = "127.0.0.1," & Puerto : modPswSql = "prueba"
         modClaveLicencia = "000999" : modAno = "2024" : modMesOpe = "01"
@@ -71,13 +71,8 @@ Public Module Servidor
 
     ''' <summary>Bases nuevas, como las crean los scripts, y la conexión de Conectar.</summary>
     Public Sub Reiniciar()
+        Iniciar()
         Conectar()
-        For Each f In Directory.GetFiles(datos)
-            File.Delete(f)
-        Next
-        For Each f In Directory.GetFiles(plantillas)
-            File.Copy(f, Path.Combine(datos, Path.GetFileName(f)))
-        Next
     End Sub
 
     Public Function Ejecutar(bd As String, sql As String, ParamArray valores() As Object) As Integer
