@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class frmCom_ConsultaCiudades
+Partial Class frmCom_ConsultaCatalogo
     Inherits System.Windows.Forms.Form
 
     'Form reemplaza a Dispose para limpiar la lista de componentes.
@@ -92,7 +92,7 @@ Partial Class frmCom_ConsultaCiudades
         Me.grdCdx.Size = New System.Drawing.Size(560, 336)
         Me.grdCdx.TabIndex = 1
         '
-        'frmCom_ConsultaCiudades
+        'frmCom_ConsultaCatalogo
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.BackColor = System.Drawing.Color.White
@@ -104,9 +104,8 @@ Partial Class frmCom_ConsultaCiudades
         Me.KeyPreview = True
         Me.MaximizeBox = False
         Me.MinimizeBox = False
-        Me.Name = "frmCom_ConsultaCiudades"
+        Me.Name = "frmCom_ConsultaCatalogo"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.Text = "Sistema de Compras - Consulta de Ciudades"
         Me.tbaPrincipal.ResumeLayout(False)
         Me.tbaPrincipal.PerformLayout()
         CType(Me.grdCdx, System.ComponentModel.ISupportInitialize).EndInit()
