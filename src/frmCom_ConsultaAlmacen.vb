@@ -7,7 +7,7 @@ Public Class frmCom_ConsultaAlmacen
     Inherits frmCom_ConsultaCatalogo
 
     Public Sub New()
-        strTabla = "OpeAlm" : strCampoClave = "OpeAlm_Clave" : strCampoDesc = "OpeAlm_Desc"
+        strConsulta = "SELECT * FROM OpeAlm ORDER BY OpeAlm_Clave" : strCampoClave = "OpeAlm_Clave" : strCampoDesc = "OpeAlm_Desc"
         strTit = {"Clave", "Descripción", "Cuenta", "Nombre de la cuenta"}
         intRep = 9 : strCatalogo = "almacenes"
         Text = "Sistema de Compras - Consulta de Almacenes"

@@ -2,11 +2,12 @@
 ''' Consulta de un catálogo de BDOpe. Con modStaRep = 1 (Reportes > Catálogos) sólo se consulta y se
 ''' imprime (Fijar_reporte); con modStaRep = 0 el renglón elegido deja su clave (Devolver) y la forma se
 ''' cierra ("" = no se eligió nada). Cada catálogo (frmCom_ConsultaCiudades, frmCom_ConsultarIvas,
-''' frmCom_ConsultaAlmacen, frmCom_ConsultaGrupos) da su tabla, columnas, títulos, reporte y variable.
+''' frmCom_ConsultaAlmacen, frmCom_ConsultaGrupos, frmCom_ConsultaSelecciones, frmCom_ConsultarAgrupaciones)
+''' da su consulta, columnas, títulos, reporte y variable.
 ''' </summary>
 Public Class frmCom_ConsultaCatalogo
 
-    Protected strTabla As String, strCampoClave As String, strCampoDesc As String, strCatalogo As String
+    Protected strConsulta As String, strCampoClave As String, strCampoDesc As String, strCatalogo As String
     Protected strTit() As String
     Protected intRep As Integer
 
@@ -28,7 +29,7 @@ Public Class frmCom_ConsultaCatalogo
         Try
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
             cnnBDOpe.Open()
-            dapCdx.SelectCommand = New SqlCommand("SELECT * FROM " & strTabla & " ORDER BY " & strCampoClave, cnnBDOpe)
+            dapCdx.SelectCommand = New SqlCommand(strConsulta, cnnBDOpe)
             datCdx = New DataTable("tblCdx")
             dapCdx.Fill(datCdx)
             davCdx = datCdx.DefaultView

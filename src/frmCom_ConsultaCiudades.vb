@@ -7,7 +7,7 @@ Public Class frmCom_ConsultaCiudades
     Inherits frmCom_ConsultaCatalogo
 
     Public Sub New()
-        strTabla = "OpeCiu" : strCampoClave = "OpeCiu_Cve" : strCampoDesc = "OpeCiu_Ciu"
+        strConsulta = "SELECT * FROM OpeCiu ORDER BY OpeCiu_Cve" : strCampoClave = "OpeCiu_Cve" : strCampoDesc = "OpeCiu_Ciu"
         strTit = {"Clave", "Ciudad", "Estado", "País"}
         intRep = 5 : strCatalogo = "ciudades"
         Text = "Sistema de Compras - Consulta de Ciudades"

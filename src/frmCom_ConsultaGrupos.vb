@@ -7,7 +7,7 @@ Public Class frmCom_ConsultaGrupos
     Inherits frmCom_ConsultaCatalogo
 
     Public Sub New()
-        strTabla = "OpeGpo" : strCampoClave = "OpeGpo_Clave" : strCampoDesc = "OpeGpo_Desc"
+        strConsulta = "SELECT * FROM OpeGpo ORDER BY OpeGpo_Clave" : strCampoClave = "OpeGpo_Clave" : strCampoDesc = "OpeGpo_Desc"
         strTit = {"Clave", "Descripción"}
         intRep = 1 : strCatalogo = "grupos"
         Text = "Sistema de Compras - Consulta de Grupos"

@@ -5,119 +5,33 @@
 ''' cierra ("" = no se eligió nada).
 ''' </summary>
 Public Class frmCom_ConsultaSelecciones
+    Inherits frmCom_ConsultaCatalogo
 
-    Private cnnBDOpe As New SqlConnection()
-    Private strCve, strDes As String
-    Private dapSel As New SqlDataAdapter()
-    Private datSel As New DataTable()
-    Private davSel As New DataView()
-
-    Private Sub frmCom_ConsultaSelecciones_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' Quien llama fija modStaRep después de New, por eso se lee aquí y no en el constructor.
-        modClaveSel = ""
-        AceptarToolStripButton.Visible = (modStaRep <> 1)
-        ImprimirToolStripButton.Visible = (modStaRep = 1)
-        If modAc = 2 Then Text = "Sistema de Compras - Consulta de Grupos para Póliza de Compras"
-        Exhibe_grid()
-        txtBuscar.Focus()
+    Public Sub New()
+        strTit = {"Clave", "Descripción", "Cuenta", "Nombre de la cuenta"}
+        intRep = 2 : strCatalogo = "selecciones"
+        Text = "Sistema de Compras - Consulta de Selecciones"
     End Sub
 
-    Private Sub Exhibe_grid()
-        Dim strTit() As String = {"Clave", "Descripción", "Cuenta", "Nombre de la cuenta"}
-        Try
-            cnnBDOpe.ConnectionString = modstrcnnBDOpe
-            cnnBDOpe.Open()
-            ' modAc lo fija quien llama: 0 = selecciones (OpeSel), 2 = grupos para póliza (OpeAcc).
-            If modAc = 2 Then
-                strCve = "OpeAcc_Clave" : strDes = "OpeAcc_Desc"
-                dapSel.SelectCommand = New SqlCommand("SELECT * FROM OpeAcc ORDER BY OpeAcc_Clave", cnnBDOpe)
-            Else
-                strCve = "OpeSel_Clave" : strDes = "OpeSel_Desc"
-                dapSel.SelectCommand = New SqlCommand("SELECT * FROM OpeSel ORDER BY OpeSel_Clave", cnnBDOpe)
-            End If
-            datSel = New DataTable("tblSel")
-            dapSel.Fill(datSel)
-            davSel = datSel.DefaultView
-            grdCdx.DataSource = davSel
-            For intI As Integer = 0 To Math.Min(strTit.Length, grdCdx.Columns.Count) - 1
-                grdCdx.Columns(intI).HeaderText = strTit(intI)
-            Next
-        Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        Finally
-            dapSel.Dispose()
-            cnnBDOpe.Close()
-        End Try
-    End Sub
-
-    Private Sub txtBuscar_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtBuscar.TextChanged
-        ' Por el principio de la clave o por cualquier parte de la descripción.
-        Dim strTxt As String = Texto_filtro(txtBuscar.Text)
-        Try
-            davSel.RowFilter = strCve & " LIKE '" & strTxt & "%' OR " & strDes & " LIKE '%" & strTxt & "%'"
-        Catch ex As Exception
-        End Try
-    End Sub
-
-    Private Function Texto_filtro(ByVal strTexto As String) As String
-        ' Dobla las comillas y encierra entre corchetes los comodines de RowFilter ([, ], *, %).
-        Return System.Text.RegularExpressions.Regex.Replace(strTexto.Trim.Replace("'", "''"), "[\[\]*%]", "[$0]")
-    End Function
-
-    Private Sub txtBuscar_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtBuscar.KeyDown
-        ' Enter elige el primer renglón que queda con el filtro; flecha abajo pasa al grid.
-        If e.KeyCode = Keys.Enter And modStaRep <> 1 Then
-            e.Handled = True
-            Seleccionar()
-        ElseIf e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
-            grdCdx.Focus()
+    Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
+        ' modAc lo fija quien llama después de New: 0 = selecciones (OpeSel), 2 = grupos para póliza (OpeAcc).
+        If modAc = 2 Then
+            Text = "Sistema de Compras - Consulta de Grupos para Póliza de Compras"
+            strCampoClave = "OpeAcc_Clave" : strCampoDesc = "OpeAcc_Desc"
+            strConsulta = "SELECT * FROM OpeAcc ORDER BY OpeAcc_Clave"
+        Else
+            strCampoClave = "OpeSel_Clave" : strCampoDesc = "OpeSel_Desc"
+            strConsulta = "SELECT * FROM OpeSel ORDER BY OpeSel_Clave"
         End If
+        MyBase.OnLoad(e)
     End Sub
 
-    Private Sub Seleccionar()
-        ' Sólo en selección (modStaRep = 0); en consulta el renglón no se devuelve.
-        If modStaRep = 1 Or grdCdx.CurrentRow Is Nothing Then Exit Sub
-        modClaveSel = CType(grdCdx.CurrentRow.DataBoundItem, DataRowView)(strCve).ToString.Trim
-        Close()
+    Protected Overrides Sub Devolver(ByVal strClave As String)
+        modClaveSel = strClave
     End Sub
 
-    Private Sub grdCdx_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdCdx.CellDoubleClick
-        If e.RowIndex >= 0 Then Seleccionar()
-    End Sub
-
-    Private Sub grdCdx_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grdCdx.KeyDown
-        ' Enter elige el renglón actual en vez de bajar al siguiente.
-        If e.KeyCode = Keys.Enter Then
-            e.Handled = True
-            Seleccionar()
-        End If
-    End Sub
-
-    Private Sub frmCom_ConsultaSelecciones_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
-        If e.KeyCode = Keys.Escape Then Close()
-    End Sub
-
-    Private Sub AceptarToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AceptarToolStripButton.Click
-        Seleccionar()
-    End Sub
-
-    Private Sub ImprimirToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImprimirToolStripButton.Click
-        ' Se imprimen los renglones que muestra el grid (con el filtro de búsqueda).
-        Cursor.Current = Cursors.WaitCursor
-        modDataView = davSel
-        modRep = 2
+    Protected Overrides Sub Fijar_reporte()
+        modRep = intRep
         mTipRep = 0
-        modFiltros = txtBuscar.Text.Trim
-        Dim frm As New frmCom_ImpReportes
-        frm.ShowDialog()
-        Cursor.Current = Cursors.Default
-        strTipo = "R"
-        strActividad = "Reporte: Catálogo de selecciones"
-        Registra_seguridad()
     End Sub
-
-    Private Sub SalirToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalirToolStripButton.Click
-        Close()
-    End Sub
-
 End Class

@@ -7,7 +7,7 @@ Public Class frmCom_ConsultarIvas
     Inherits frmCom_ConsultaCatalogo
 
     Public Sub New()
-        strTabla = "OpeIva" : strCampoClave = "OpeIva_Clave" : strCampoDesc = "OpeIva_Des"
+        strConsulta = "SELECT * FROM OpeIva ORDER BY OpeIva_Clave" : strCampoClave = "OpeIva_Clave" : strCampoDesc = "OpeIva_Des"
         strTit = {"Clave", "Tasa", "Tipo DIOT", "Descripción"}
         intRep = 4 : strCatalogo = "tablas de iva"
         Text = "Sistema de Compras - Consulta de Tablas de IVA"
