@@ -232,7 +232,9 @@ Public Class frmCom_AltaAgrupaciones
     End Sub
 
     Private Sub mnuConIns_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConIns.Click
-        ' Abre en el tipo tecleado (4 si no hay); devuelve la clave completa en modClaveIns.
+        ' Abre en el tipo tecleado (4 si no hay); devuelve la clave completa en modClaveIns. Sin
+        ' agrupación tecleada no hay a qué agregar el insumo, como en el grid.
+        If Not fraIns.Enabled Then txtGpo.Focus() : Exit Sub
         modTip = If(Len(txtIns.Text) > 0, CInt(Val(Mid(txtIns.Text, 1, 1))), 4)
         modStaRep = 0
         Dim frm As New frmCom_ConsultaInsumos

@@ -33,6 +33,7 @@ Public Class frmCom_AsignarGpo
             davIns = datIns.DefaultView
             grdIns.DataSource = davIns
             grdIns.Columns("aSel").Visible = False
+            grdIns.Columns("aCve").HeaderText = "Clave" : grdIns.Columns("aDes").HeaderText = "Descripción"
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally

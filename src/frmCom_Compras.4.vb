@@ -864,6 +864,8 @@ Partial Public Class frmCom_Compras
         decTotSub = Math.Round(decTotSub, 2) : decTotIva = Math.Round(decTotIva, 2)
         Calcular_Retenciones()
         decTotRetIsr = Math.Round(decTotRetIsr, 2) : decTotRetIva = Math.Round(decTotRetIva, 2)
+        ' El ieps es el de esta factura (txtIeps); otra forma pudo dejar el de otra en mdecIeps.
+        mdecIeps = Importe(txtIeps.Text)
         decTotTot = Math.Round(decTotSub + decTotIva - decTotRetIsr - decTotRetIva + mdecIeps, 2)
         txtRetIsr.Text = Format(decTotRetIsr, "#,##0.00") : txtRetIva.Text = Format(decTotRetIva, "#,##0.00") : txtIeps.Text = Format(mdecIeps, "#,##0.00")
         lblSub.Text = Format(decTotSub, "#,##0.00") : txtIva.Text = Format(decTotIva, "#,##0.00") : lblTot.Text = Format(decTotTot, "#,##0.00")

@@ -10,6 +10,15 @@ Public Class frmCom_ConsultaCatalogo
     Protected strConsulta As String, strCampoClave As String, strCampoDesc As String, strCatalogo As String
     Protected strTit() As String
     Protected intRep As Integer
+    ' El menú (Reportes > Catálogos) fija modStaRep = 1 después de New; un reporte que abre este selector
+    ' para sus filtros ya lo tenía en 1 al crearlo y espera la clave de vuelta.
+    Private ReadOnly intStaRepAlCrear As Integer = modStaRep
+
+    Protected ReadOnly Property bolConsulta As Boolean
+        Get
+            Return modStaRep = 1 And intStaRepAlCrear <> 1
+        End Get
+    End Property
 
     Private cnnBDOpe As New SqlConnection()
     Private dapCdx As New SqlDataAdapter()
@@ -19,8 +28,8 @@ Public Class frmCom_ConsultaCatalogo
     Private Sub frmCom_ConsultaCatalogo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Quien llama fija modStaRep después de New, por eso se lee aquí y no en el constructor.
         Devolver("")
-        AceptarToolStripButton.Visible = (modStaRep <> 1)
-        ImprimirToolStripButton.Visible = (modStaRep = 1)
+        AceptarToolStripButton.Visible = Not bolConsulta
+        ImprimirToolStripButton.Visible = bolConsulta
         Exhibe_grid()
         txtBuscar.Focus()
     End Sub
@@ -61,7 +70,7 @@ Public Class frmCom_ConsultaCatalogo
 
     Private Sub txtBuscar_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtBuscar.KeyDown
         ' Enter elige el primer renglón que queda con el filtro; flecha abajo pasa al grid.
-        If e.KeyCode = Keys.Enter And modStaRep <> 1 Then
+        If e.KeyCode = Keys.Enter And Not bolConsulta Then
             e.Handled = True
             Seleccionar()
         ElseIf e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
@@ -70,8 +79,8 @@ Public Class frmCom_ConsultaCatalogo
     End Sub
 
     Private Sub Seleccionar()
-        ' Sólo en selección (modStaRep = 0); en consulta el renglón no se devuelve.
-        If modStaRep = 1 Or grdCdx.CurrentRow Is Nothing Then Exit Sub
+        ' Sólo en selección; en consulta el renglón no se devuelve.
+        If bolConsulta Or grdCdx.CurrentRow Is Nothing Then Exit Sub
         Devolver(CType(grdCdx.CurrentRow.DataBoundItem, DataRowView)(strCampoClave).ToString.Trim)
         Close()
     End Sub

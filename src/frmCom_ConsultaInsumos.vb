@@ -14,12 +14,17 @@ Public Class frmCom_ConsultaInsumos
     Private datTip As New DataTable()
     Private datGpo As New DataTable()
     Private strIns As String
+    ' El menú (Reportes > Catálogos) fija modStaRep = 1 después de New; un reporte que abre este selector
+    ' para sus filtros ya lo tenía en 1 al crearlo y espera la clave de vuelta.
+    Private ReadOnly intStaRepAlCrear As Integer = modStaRep
+    Private bolConsulta As Boolean
 
     Private Sub frmCom_ConsultaInsumos_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Quien llama fija modStaRep y modTip después de New, por eso se leen aquí.
         modClaveIns = ""
-        AceptarToolStripButton.Visible = (modStaRep <> 1)
-        ImprimirToolStripButton.Visible = (modStaRep = 1)
+        bolConsulta = (modStaRep = 1 And intStaRepAlCrear <> 1)
+        AceptarToolStripButton.Visible = Not bolConsulta
+        ImprimirToolStripButton.Visible = bolConsulta
         Exhibe_grid()
         Cargar_combos()
         txtBuscar.Focus()
@@ -104,7 +109,7 @@ Public Class frmCom_ConsultaInsumos
 
     Private Sub txtBuscar_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtBuscar.KeyDown
         ' Enter elige el primer renglón que queda con el filtro; flecha abajo pasa al grid.
-        If e.KeyCode = Keys.Enter And modStaRep <> 1 Then
+        If e.KeyCode = Keys.Enter And Not bolConsulta Then
             e.Handled = True
             Seleccionar()
         ElseIf e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
@@ -113,8 +118,8 @@ Public Class frmCom_ConsultaInsumos
     End Sub
 
     Private Sub Seleccionar()
-        ' Sólo en selección (modStaRep = 0); en consulta el renglón no se devuelve.
-        If modStaRep = 1 Or grdCdx.CurrentRow Is Nothing Then Exit Sub
+        ' Sólo en selección; en consulta el renglón no se devuelve.
+        If bolConsulta Or grdCdx.CurrentRow Is Nothing Then Exit Sub
         modClaveIns = CType(grdCdx.CurrentRow.DataBoundItem, DataRowView)("aCve").ToString.Trim
         Close()
     End Sub

@@ -12,12 +12,17 @@ Public Class frmCom_ConsultaProveedores
     Private davPrv As New DataView()
     Private datGpo As New DataTable()
     Private strPrv As String
+    ' El menú (Reportes > Catálogos) fija modStaRep = 1 después de New; un reporte que abre este selector
+    ' para sus filtros ya lo tenía en 1 al crearlo y espera la clave de vuelta.
+    Private ReadOnly intStaRepAlCrear As Integer = modStaRep
+    Private bolConsulta As Boolean
 
     Private Sub frmCom_ConsultaProveedores_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Quien llama fija modStaRep después de New, por eso se lee aquí y no en el constructor.
         modClavePrv = ""
-        AceptarToolStripButton.Visible = (modStaRep <> 1)
-        ImprimirToolStripButton.Visible = (modStaRep = 1)
+        bolConsulta = (modStaRep = 1 And intStaRepAlCrear <> 1)
+        AceptarToolStripButton.Visible = Not bolConsulta
+        ImprimirToolStripButton.Visible = bolConsulta
         Exhibe_grid()
         Cargar_combos()
         txtBuscar.Focus()
@@ -92,7 +97,7 @@ Public Class frmCom_ConsultaProveedores
 
     Private Sub txtBuscar_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtBuscar.KeyDown
         ' Enter elige el primer renglón que queda con el filtro; flecha abajo pasa al grid.
-        If e.KeyCode = Keys.Enter And modStaRep <> 1 Then
+        If e.KeyCode = Keys.Enter And Not bolConsulta Then
             e.Handled = True
             Seleccionar()
         ElseIf e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
@@ -101,8 +106,8 @@ Public Class frmCom_ConsultaProveedores
     End Sub
 
     Private Sub Seleccionar()
-        ' Sólo en selección (modStaRep = 0); en consulta el renglón no se devuelve.
-        If modStaRep = 1 Or grdCdx.CurrentRow Is Nothing Then Exit Sub
+        ' Sólo en selección; en consulta el renglón no se devuelve.
+        If bolConsulta Or grdCdx.CurrentRow Is Nothing Then Exit Sub
         modClavePrv = CType(grdCdx.CurrentRow.DataBoundItem, DataRowView)("aCve").ToString.Trim
         Close()
     End Sub

@@ -16,8 +16,8 @@ Public Class frmCom_ConsultarAgrupaciones
 
     Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
         ' Una agrupación es un grupo (OpeGpo) con renglones insumo/cantidad en vwStk. Para elegir
-        ' basta un renglón por agrupación; la consulta e impresión (modStaRep = 1) muestran sus insumos.
-        If modStaRep = 1 Then
+        ' basta un renglón por agrupación; la consulta e impresión (bolConsulta) muestran sus insumos.
+        If bolConsulta Then
             strConsulta = "SELECT vwStk.aGpo AS aCve, OpeGpo.OpeGpo_Desc AS aDgp, vwStk.aIns, vwStk.aDes, vwStk.aUco, vwStk.aCan " & _
                           "FROM vwStk LEFT OUTER JOIN OpeGpo ON vwStk.aGpo = OpeGpo.OpeGpo_Clave ORDER BY vwStk.aGpo, vwStk.aIns"
             strTit = {"Agrupación", "Descripción", "Insumo", "Descripción del insumo", "Unidad", "Cantidad"}

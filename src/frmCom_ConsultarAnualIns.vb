@@ -2,7 +2,7 @@
 ''' Compras del año mes por mes (Ene..Dic, aTot, aPrm), según modRep (lo pone el menú):
 ''' 28 compra sugerida (vwComSug), 29 por insumo (cantidades de sp_CompraMes, como
 ''' frmCom_ConsultarCompras.Carga_ComprasMes), 30 por proveedor, 31 por grupo y 32 por
-''' clasificación (importes de vwMov). Imprime con el mismo modRep.
+''' clasificación (importes de vwMov), sólo del año de operación (modAno). Imprime con el mismo modRep.
 ''' </summary>
 Public Class frmCom_ConsultarAnualIns
 
@@ -68,10 +68,11 @@ Public Class frmCom_ConsultarAnualIns
             strAnu = "SELECT * FROM vwComSug ORDER BY aCve"
         Else
             strAnu = "SELECT OpeIns_Cve AS aCve, OpeIns_Des AS aDes, OpeIns_Uco AS aUco FROM OpeIns " & _
-                     "WHERE OpeIns_Cve IN (SELECT OpeMov.OpeMov_Ins FROM OpeMov INNER JOIN OpeDoc ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve WHERE OpeDoc.OpeDoc_Tip = 'C') " & _
+                     "WHERE OpeIns_Cve IN (SELECT OpeMov.OpeMov_Ins FROM OpeMov INNER JOIN OpeDoc ON OpeMov.OpeMov_Cve = OpeDoc.OpeDoc_Cve WHERE OpeDoc.OpeDoc_Tip = 'C' AND YEAR(OpeDoc.OpeDoc_Fec) = @Ano) " & _
                      "ORDER BY OpeIns_Cve"
         End If
         dapAnu.SelectCommand = New SqlCommand(strAnu, cnnBDOpe)
+        dapAnu.SelectCommand.Parameters.AddWithValue("@Ano", CInt(modAno))
         datAnu = New DataTable
         dapAnu.Fill(datAnu)
         Agrega_Columnas()
@@ -84,8 +85,9 @@ Public Class frmCom_ConsultarAnualIns
                 datMov = New DataTable
                 dapAnu.SelectCommand = cmdMov
                 dapAnu.Fill(datMov)
-                ' Sin compras en el mes, Compute devuelve DBNull y el mes queda en cero.
-                Dim objCan As Object = datMov.Compute("SUM(aCan)", "")
+                ' Sólo las del año de operación (BDOpe guarda todos los años). Sin compras en el mes,
+                ' Compute devuelve DBNull y el mes queda en cero.
+                Dim objCan As Object = datMov.Compute("SUM(aCan)", "aFec >= #1/1/" & modAno & "# AND aFec < #1/1/" & (CInt(modAno) + 1) & "#")
                 dr(strMes(intMes - 1)) = If(IsDBNull(objCan), 0, objCan)
                 cmdMov.Dispose()
             Next
@@ -98,15 +100,16 @@ Public Class frmCom_ConsultarAnualIns
         Dim drAnu As DataRow
         Select Case modRep
             Case 30
-                strAnu = "SELECT aNum AS aCve, MAX(aNom) AS aDes, aMes, SUM(aExt) AS aImp FROM vwMov WHERE aTip = 'C' GROUP BY aNum, aMes"
+                strAnu = "SELECT aNum AS aCve, MAX(aNom) AS aDes, aMes, SUM(aExt) AS aImp FROM vwMov WHERE aTip = 'C' AND YEAR(aFec) = @Ano GROUP BY aNum, aMes"
             Case 31
                 strAnu = "SELECT vwMov.aGpo AS aCve, MAX(OpeGpo.OpeGpo_Desc) AS aDes, vwMov.aMes, SUM(vwMov.aExt) AS aImp " & _
-                         "FROM vwMov LEFT OUTER JOIN OpeGpo ON vwMov.aGpo = OpeGpo.OpeGpo_Clave WHERE vwMov.aTip = 'C' GROUP BY vwMov.aGpo, vwMov.aMes"
+                         "FROM vwMov LEFT OUTER JOIN OpeGpo ON vwMov.aGpo = OpeGpo.OpeGpo_Clave WHERE vwMov.aTip = 'C' AND YEAR(vwMov.aFec) = @Ano GROUP BY vwMov.aGpo, vwMov.aMes"
             Case Else
                 strAnu = "SELECT vwMov.aTii AS aCve, MAX(OpeTip.OpeTip_Des) AS aDes, vwMov.aMes, SUM(vwMov.aExt) AS aImp " & _
-                         "FROM vwMov LEFT OUTER JOIN OpeTip ON vwMov.aTii = OpeTip.OpeTip_Cve WHERE vwMov.aTip = 'C' GROUP BY vwMov.aTii, vwMov.aMes"
+                         "FROM vwMov LEFT OUTER JOIN OpeTip ON vwMov.aTii = OpeTip.OpeTip_Cve WHERE vwMov.aTip = 'C' AND YEAR(vwMov.aFec) = @Ano GROUP BY vwMov.aTii, vwMov.aMes"
         End Select
         dapAnu.SelectCommand = New SqlCommand(strAnu, cnnBDOpe)
+        dapAnu.SelectCommand.Parameters.AddWithValue("@Ano", CInt(modAno))
         dapAnu.Fill(datGrp)
         datAnu = New DataTable
         datAnu.Columns.Add("aCve", GetType(String))

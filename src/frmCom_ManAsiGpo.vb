@@ -24,6 +24,8 @@ Public Class frmCom_ManAsiGpo
             If cmbGpo.Items.Count > 0 Then cmbGpo.SelectedIndex = 0
             davIns = datIns.DefaultView
             grdIns.DataSource = davIns
+            grdIns.Columns("aCve").HeaderText = "Clave" : grdIns.Columns("aDes").HeaderText = "Descripción"
+            grdIns.Columns("aGpo").HeaderText = "Grupo"
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally

@@ -24,6 +24,8 @@ Public Class frmCom_ManAsiSel
             davIns = datIns.DefaultView
             grdIns.DataSource = davIns
             grdIns.Columns("aSel").Visible = False
+            grdIns.Columns("aCve").HeaderText = "Clave" : grdIns.Columns("aDes").HeaderText = "Descripción"
+            grdIns.Columns("aAsi").HeaderText = "Asignada"
             For Each dr As DataRow In datSel.Rows
                 cmbSel.Items.Add(dr(0).ToString.Trim & " - " & dr(1).ToString.Trim)
             Next

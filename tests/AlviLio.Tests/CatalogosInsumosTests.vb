@@ -245,9 +245,16 @@ Public Class CatalogosInsumosTests
         Servidor.Ejecutar("BDOpe", "INSERT INTO OpeGpo (OpeGpo_Clave, OpeGpo_Desc) VALUES ('002', 'KIT')")
         Servidor.Ejecutar("BDOpe", "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco) VALUES ('100001', 'TORNILLO', 'PZA')")
         Dim d As New Dialogos
+        d.Al(Of frmCom_ConsultaInsumos)(Sub(p)
+                                             p.cmbTip.SelectedIndex = 0
+                                             p.AceptarToolStripButton.PerformClick()
+                                         End Sub)
         Using f As New frmCom_AltaAgrupaciones
             d.Ejecutar(Sub()
                            f.Show()
+                           ' Sin agrupación tecleada el selector de insumos no deja ninguno.
+                           f.mnuConIns.PerformClick()
+                           Assert.Equal("", f.txtIns.Text)
                            f.txtGpo.Text = "9" : Enter(f, "txtGpo_KeyDown", f.txtGpo)
                            Assert.NotEqual("", f.ErrorProv.GetError(f.txtGpo))
                            Assert.False(f.GuardarToolStripButton.Enabled)

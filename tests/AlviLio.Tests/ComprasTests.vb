@@ -221,6 +221,8 @@ Public Class ComprasTests
                            f.ConsultarPedidosPendientesToolStripMenuItem.PerformClick()
                            Assert.Equal({"", ""}, {f.lblOc.Text, f.txtPrv.Text})
                            Assert.Empty(Rejilla(f.grdCdx, "aIns"))
+                           ' El ieps de otra compra que deja Consultar > Detalle (frmCom_ReimprimeFac) no entra en ésta.
+                           mdecIeps = 21.6D
                            f.ConsultarPedidosPendientesToolStripMenuItem.PerformClick()
                            Assert.Equal({"000007", "00001", "82.00", "95.12"}, {f.lblOc.Text, f.txtPrv.Text, f.lblSub.Text, f.lblTot.Text})
                            Assert.Equal({"100001 6 12", "100002 5 2"}, Rejilla(f.grdCdx, "aIns", "aCan", "aUni"))
@@ -232,7 +234,7 @@ Public Class ComprasTests
         Assert.Empty(d.Mensajes)
         Assert.Equal({"100001 10", "100002 5"}, Leer("BDOpe", "SELECT OpeMoc_Ins, OpeMoc_Sur FROM OpeMoc ORDER BY OpeMoc_Con"))
         Assert.Equal({"0"}, Leer("BDOpe", "SELECT OpeOco_Sfa FROM OpeOco"))
-        Assert.Equal({"000001D-1 000007 82 13.12"}, Leer("BDOpe", "SELECT OpeDoc_Cve, OpeDoc_Ord, OpeDoc_SubTot, OpeDoc_Iva FROM OpeDoc"))
+        Assert.Equal({"000001D-1 000007 82 13.12 0"}, Leer("BDOpe", "SELECT OpeDoc_Cve, OpeDoc_Ord, OpeDoc_SubTot, OpeDoc_Iva, OpeDoc_Ies FROM OpeDoc"))
         Assert.Equal({"100001 6 12", "100002 5 2"}, Leer("BDOpe", "SELECT OpeMov_Ins, OpeMov_Can, OpeMov_Uni FROM OpeMov ORDER BY OpeMov_Con"))
     End Sub
 

@@ -228,6 +228,31 @@ Public Class ConsultarComprasTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Abierta por el menú (modStaRep = 1), su selector de grupos (clic derecho) devuelve el grupo buscado y queda como
+    ''' filtro; el catálogo se imprime sólo desde Reportes > Catálogos.
+    ''' </summary>
+    <Fact>
+    Public Sub Selector_de_grupo_abierto_desde_el_reporte_devuelve_el_grupo_elegido()
+        Compras()
+        modTip = 0 : modRep = 11
+        Dim d As New Dialogos
+        d.Al(Of frmCom_ConsultaGrupos)(Sub(p)
+                                            p.txtBuscar.Text = "FERRE"
+                                            p.AceptarToolStripButton.PerformClick()
+                                        End Sub)
+        Using f As New frmCom_ConsultarCompras
+            modStaRep = 1
+            d.Ejecutar(Sub()
+                           f.Show()
+                           f.cmnuGpo.PerformClick()
+                       End Sub)
+            modStaRep = 0
+            Assert.Equal({"001", "001"}, {modClaveGpo, f.txtGpo.Text})
+        End Using
+        Assert.Empty(d.Mensajes)
+    End Sub
+
     <Theory>
     <InlineData(10, "")>
     <InlineData(11, "chkRes=1")>

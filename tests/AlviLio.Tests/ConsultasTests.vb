@@ -69,12 +69,14 @@ Public Class ConsultasTests
     <InlineData(GetType(frmCom_ConsultarAgrupaciones), "cyrGruposIns", "002")>
     Public Sub Consulta_de_catalogo_imprime_en_el_visor_los_renglones_que_deja_la_busqueda(forma As Type, reporte As String, clave As String)
         Sembrar()
-        modStaRep = 1 : modAc = 0 : modBan = 0
+        modAc = 0 : modBan = 0
         Dim rep As ReportDocument = Nothing
         Dim d As New Dialogos
         d.Al(Of frmCom_ImpReportes)(Sub(r) rep = CType(r.CrystalReportViewer1.ReportSource, ReportDocument))
         d.Ejecutar(Sub()
                        Using f = CType(Activator.CreateInstance(forma), Form)
+                           ' Como el menú: modStaRep = 1 después de New.
+                           modStaRep = 1
                            f.Show()
                            Miembro(f, "txtBuscar").Text = "ELEGID"
                            Miembro(f, "ImprimirToolStripButton").PerformClick()

@@ -299,6 +299,8 @@ Public Class SistemaTests
         Documento("F1", New Date(2024, 1, 10), 2, 10)
         Documento("F2", New Date(2024, 3, 10), 3, 10)
         Documento("F3", New Date(2024, 1, 20), 100, 1, tip:="E")
+        ' Otro año en la misma BDOpe: no cuenta en el año de operación (modAno 2024).
+        Documento("F4", New Date(2023, 1, 5), 7, 10)
         Dim impreso As ReportDocument = Nothing
         Dim d As New Dialogos
         d.Al(Of frmCom_ImpReportes)(Sub(r) impreso = CType(r.CrystalReportViewer1.ReportSource, ReportDocument))
