@@ -549,7 +549,7 @@ Partial Public Class frmCom_ManModCom
     End Sub
 
     ''' <summary>
-    ''' Totals the debit and credit columns by moving the grid's current row. The labels show the
+    ''' Totals the debit and credit columns row by row (the grid's current row moves along). The labels show the
     ''' totals for a balance check. For example, 1234.5 displays as "1,234.50".
     ''' </summary>
     Private Sub Calcula_total2()
@@ -559,8 +559,8 @@ Partial Public Class frmCom_ManModCom
         intReg = (davCdx2.Count.ToString)
         grdCdx2.CurrentRowIndex = 0
         For intI = 1 To intReg
-            decDebe = decDebe + davCdx2.Item(grdCdx2.CurrentRowIndex)("aDeb")
-            decHaber = decHaber + davCdx2.Item(grdCdx2.CurrentRowIndex)("aHab")
+            decDebe = decDebe + davCdx2.Item(intI - 1)("aDeb")
+            decHaber = decHaber + davCdx2.Item(intI - 1)("aHab")
             grdCdx2.CurrentRowIndex = intI
         Next
         lblReg2.Text = davCdx2.Count.ToString

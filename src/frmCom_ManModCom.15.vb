@@ -67,8 +67,7 @@ Partial Public Class frmCom_ManModCom
 
     Private Function Validar_Info() As Boolean
 
-        ' The row read at 156 is the grid's current row, not intI. This reset and the advance at
-        ' 172 keep the two in step.
+        ' Each pass reads row intI; the grid's current row only follows it.
         If davCdx2.Count > 0 Then
             grdCdx2.CurrentRowIndex = 0
         End If
@@ -80,7 +79,7 @@ Partial Public Class frmCom_ManModCom
 
             Try
 
-                strCtaContab = davCdx2.Item(grdCdx2.CurrentRowIndex).Item("aCta")
+                strCtaContab = davCdx2.Item(intI).Item("aCta")
                 ' Leer_CtaContab2 needs cnnBDCnt open. Each exit path below closes and disposes it
                 ' before returning False.
                 Leer_CtaContab2()
@@ -146,14 +145,14 @@ Partial Public Class frmCom_ManModCom
 
         For intI = 0 To davCdx2.Count - 1
             grdCdx2.CurrentRowIndex = intI
-            strCtaContab = davCdx2.Item(grdCdx2.CurrentRowIndex).Item("aCta").Trim
+            strCtaContab = davCdx2.Item(intI).Item("aCta").Trim
             Leer_CtaContab3()
             ' Only accounts whose catalog flag is "S" get the folio, the RFC and the exchange
             ' rate. Other lines keep what they had.
             If strStaUuid = "S" Then
-                davCdx2.Item(grdCdx2.CurrentRowIndex).Item("aUuidCdx") = strUuid
-                davCdx2.Item(grdCdx2.CurrentRowIndex).Item("aRfcCdx") = strRfc
-                davCdx2.Item(grdCdx2.CurrentRowIndex).Item("aTcCdx") = decTca
+                davCdx2.Item(intI).Item("aUuidCdx") = strUuid
+                davCdx2.Item(intI).Item("aRfcCdx") = strRfc
+                davCdx2.Item(intI).Item("aTcCdx") = decTca
             End If
 
         Next intI

@@ -249,8 +249,10 @@ Partial Public Class frmCom_ManModCom
     Private Sub btnBorrar_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnBorrar.Click
         If grdCdx.CurrentRowIndex <> -1 Then
             ' The row is deleted by grid row index, which assumes the grid shows davCdx in the
-            ' same order.
-            davCdx.Delete(grdCdx.CurrentRowIndex)
+            ' same order. The cursor leaves it first: Mono's DataGrid keeps a deleted current row.
+            Dim intRen As Integer = grdCdx.CurrentRowIndex
+            grdCdx.CurrentRowIndex = 0
+            davCdx.Delete(intRen)
             If davCdx.Count > 0 Then
                 bolCalcIva = True
                 Calcula_total()

@@ -368,10 +368,8 @@ Partial Public Class frmCom_ReimprimeFac
                 decTotRetIva = 0
             Case 1, 2
                 decTotRetIsr = (decTotSub * mdecPorRetIsr) / 100
-                ' The IVA retention rate is applied as a factor, not divided by 100 like the ISR
-                ' rate, so mdecPorRetIva must already be a fraction of the tax. For example, a
-                ' subtotal of 1000 at 16% with a factor of 0.5 retains 80.
-                decTotRetIva = ((decTotSub * decPiv) / 100) * mdecPorRetIva
+                ' Both rates are percentages of the subtotal, as in frmCom_Compras and frmCom_ManModCom.
+                decTotRetIva = (decTotSub * mdecPorRetIva) / 100
             Case 3
                 decTotRetIsr = 0
                 decTotRetIva = decTotIva

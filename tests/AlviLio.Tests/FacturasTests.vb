@@ -85,6 +85,17 @@ Public Class FacturasTests
         Assert.Contains(Bitacora(), Function(b) b.StartsWith("B Baja: Compra , A1, "))
     End Sub
 
+    ''' <summary>Abre Consultar compras como el menú (modStaRep = 1); el usuario la usa con el manejador dado.</summary>
+    Private Shared Sub Consultar(d As Dialogos, usuario As Action(Of frmCom_ReimprimeFac))
+        d.Al(usuario)
+        d.Ejecutar(Sub()
+                       Dim f As New frmCom_ReimprimeFac
+                       modRep = 0 : modTip = 0 : modStaRep = 1
+                       f.ShowDialog()
+                   End Sub)
+        modStaRep = 0
+    End Sub
+
     <Fact>
     Public Sub Consultar_del_menu_da_total_e_importe_con_letra_y_reimprime_la_compra_y_sus_etiquetas()
         Servidor.Reiniciar()
@@ -95,18 +106,12 @@ Public Class FacturasTests
         Dim reportes As New List(Of ReportDocument), vista As String = Nothing
         Dim d As New Dialogos
         d.Al(Of frmCom_ImpReportes)(Sub(r) reportes.Add(CType(r.CrystalReportViewer1.ReportSource, ReportDocument)))
-        d.Al(Of frmCom_ReimprimeFac)(Sub(f)
-                                        f.CalcularToolStripButton1.PerformClick()
-                                        vista = f.lblNumFac.Text & " " & CDec(CType(f.grdDoc.DataSource, DataView)(0)("aTot")).ToString("0.00") & " " & f.lblTot.Text & " " & f.lblImporteTexto.Text
-                                        f.ImprimirToolStripButton.PerformClick()
-                                        f.Imprimir2ToolStripButton.PerformClick()
-                                    End Sub)
-        d.Ejecutar(Sub()
-                       Dim f As New frmCom_ReimprimeFac
-                       modRep = 0 : modTip = 0 : modStaRep = 1
-                       f.ShowDialog()
-                   End Sub)
-        modStaRep = 0
+        Consultar(d, Sub(f)
+                         f.CalcularToolStripButton1.PerformClick()
+                         vista = f.lblNumFac.Text & " " & CDec(CType(f.grdDoc.DataSource, DataView)(0)("aTot")).ToString("0.00") & " " & f.lblTot.Text & " " & f.lblImporteTexto.Text
+                         f.ImprimirToolStripButton.PerformClick()
+                         f.Imprimir2ToolStripButton.PerformClick()
+                     End Sub)
         Assert.Empty(d.Mensajes)
         Assert.Equal("1 1160.00 1,160.00 (MIL CIENTO SESENTA PESOS 00/100 M.N.)", vista)
         Assert.Equal(2, reportes.Count)
@@ -117,6 +122,24 @@ Public Class FacturasTests
         Assert.Equal(Enumerable.Range(1, 10).Select(Function(n) n.ToString("00000000")), reportes(1).DataSource.Rows.Cast(Of DataRow).Select(Function(r) r("aFol1").ToString))
         Assert.Equal(10, CInt(Servidor.Leer("BDOpe", "SELECT OpeFol_FolEti FROM OpeFol").Rows(0)(0)))
         Assert.Contains(Bitacora(), Function(b) b.StartsWith("R Reporte: Reimprime compra A1, "))
+    End Sub
+
+    ''' <summary>Honorarios (tipo 1): isr e iva retenidos son porcentajes del subtotal, como los graba la compra.</summary>
+    <Fact>
+    Public Sub Consultar_honorarios_retiene_isr_e_iva_sobre_el_subtotal()
+        Servidor.Reiniciar()
+        Compra()
+        Servidor.Ejecutar("BDOpe", "UPDATE OpeDoc SET OpeDoc_SubTot = 1450, OpeDoc_Iva = 232, OpeDoc_RetIsr = 145, OpeDoc_RetIva = 154.67, OpeDoc_TipFac = '1'")
+        Servidor.Ejecutar("BDOpe", "UPDATE OpeMov SET OpeMov_Can = 1, OpeMov_Uni = 1450, OpeMov_Cto = 1450, OpeMov_Iva = 232")
+        modVecCom = Vector() : mdecPorRetIsr = 10 : mdecPorRetIva = 10.6667D
+        Dim vista As String = Nothing
+        Dim d As New Dialogos
+        Consultar(d, Sub(f)
+                         f.CalcularToolStripButton1.PerformClick()
+                         vista = String.Join(" ", f.lblRetIsr.Text, f.lblRetIva.Text, f.lblTot.Text)
+                     End Sub)
+        Assert.Empty(d.Mensajes)
+        Assert.Equal("145.00 154.67 1,382.33", vista)
     End Sub
 
     <Fact>

@@ -105,6 +105,7 @@ Public Class ModificarComprasTests
             Dim renglones = CType(f.grdCdx.DataSource, DataView)
             Assert.Equal({"100001 10 100"}, renglones.Cast(Of DataRowView).Select(Function(r) r("aIns").ToString.Trim & " " & CDec(r("aCan")).ToString("0.##") & " " & CDec(r("aUni")).ToString("0.##")))
             Assert.Equal(3, CType(f.grdCdx2.DataSource, DataView).Count)
+            Assert.Equal({"1,160.00", "1,160.00"}, {f.lblDebe.Text, f.lblHaber.Text})
             d.Ejecutar(AddressOf f.Close)
         End Using
         Assert.Empty(d.Mensajes)
@@ -138,11 +139,42 @@ Public Class ModificarComprasTests
         Assert.Equal(1, mov.Rows.Count)
         Dim cdx = Servidor.Leer(Cnt, "SELECT CntCdx_Cta, CntCdx_Deb, CntCdx_Hab FROM CntCdx WHERE CntCdx_Clave = @p0 ORDER BY CntCdx_Con", Pol)
         Assert.Equal({"1150 1130 0", "1190 172.8 0", "2100 0 1252.8", "4100 0 50"}, cdx.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString.Trim & " " & CDec(r(1)).ToString("0.##") & " " & CDec(r(2)).ToString("0.##")))
+        Assert.Equal({"2100"}, Servidor.Leer(Cnt, "SELECT CntCdx_Cta FROM CntCdx WHERE CntCdx_Uuid = @p0", Uuid).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString.Trim))
         Assert.Equal(#1/20/2024#, Servidor.Leer(Cnt, "SELECT CntPol_Fec FROM CntPol WHERE CntPol_Clave = @p0", Pol).Rows(0)(0))
         Dim cxp = Servidor.Leer("BDCxp_000999_2024", "SELECT CxpDoc_Imp, CxpDoc_Fec, CxpDoc_Ven, CxpCdx_Hab FROM CxpDoc INNER JOIN CxpCdx ON CxpCdx_Cve = CxpDoc_Cve").Rows
         Assert.Equal(New Object() {1252.8D, #1/20/2024#, #2/19/2024#, 1252.8D}, cxp(0).ItemArray)
         Assert.Equal(New Object() {#1/20/2024#, 1080D, 172.8D}, Servidor.Leer("BDDot", "SELECT DotDoc_Fec, DotDoc_Va15, DotDoc_Iva15 FROM DotDoc").Rows(0).ItemArray)
         Assert.Contains(Bitacora(), Function(b) b.StartsWith("M Modificación: Compra , A1, "))
+    End Sub
+
+    ''' <summary>
+    ''' Con un segundo renglón (5 tuercas a 20): al quitarlo (clic en el renglón y Borrar) los totales y la póliza vuelven
+    ''' a los de la compra sola y al guardar quedan así la compra, la póliza y el documento por pagar.
+    ''' </summary>
+    <Fact>
+    Public Sub Quitar_un_renglon_recalcula_y_al_guardar_queda_lo_que_muestra_la_forma()
+        Compra()
+        Servidor.Ejecutar("BDOpe", "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Tip, OpeIns_Iva, OpeIns_Pco) VALUES ('100002', 'TUERCA', 'PZA', '1', '1', 20)")
+        Servidor.Ejecutar("BDOpe", "INSERT INTO OpeMov (OpeMov_Cve, OpeMov_Ins, OpeMov_Can, OpeMov_Uni, OpeMov_Cto, OpeMov_Iva, OpeMov_Pes, OpeMov_Txt) VALUES ('" & Cve & "', '100002', 5, 20, 20, 16, 0, 'TUERCA')")
+        Servidor.Ejecutar("BDOpe", "UPDATE OpeDoc SET OpeDoc_Iva = 176, OpeDoc_SubTot = 1100")
+        Parametros(2, 8, 10, 59)
+        Dim d As New Dialogos
+        Using f = Abrir(d)
+            d.Ejecutar(Sub()
+                           Assert.Equal({"1,100.00", "176.00", "1,276.00"}, {f.lblSub.Text, f.txtIva.Text, f.lblTot.Text})
+                           f.grdCdx.CurrentRowIndex = 1
+                           Privado.Llamar(f, "GridCdx_Clic")
+                           f.btnBorrar.PerformClick()
+                           Assert.Equal({"1,000.00", "160.00", "1,160.00", "1,160.00"}, {f.lblSub.Text, f.txtIva.Text, f.lblTot.Text, f.lblDebe.Text})
+                           f.GuardarToolStripButton.PerformClick()
+                           f.Close()
+                       End Sub)
+        End Using
+        Assert.Empty(d.Mensajes)
+        Assert.Equal({"100001"}, Servidor.Leer("BDOpe", "SELECT aIns FROM vwMov WHERE aCve = @p0", Cve).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString.Trim))
+        Assert.Equal(New Object() {1000D, 160D}, Servidor.Leer("BDOpe", "SELECT aSubTot, aIva FROM vwDoc WHERE aCve = @p0", Cve).Rows(0).ItemArray)
+        Assert.Equal(1160D, CDec(Servidor.Leer(Cnt, "SELECT CntCdx_Hab FROM CntCdx WHERE CntCdx_Clave = @p0 AND CntCdx_Cta = '2100'", Pol).Rows(0)(0)))
+        Assert.Equal(1160D, CDec(Servidor.Leer("BDCxp_000999_2024", "SELECT CxpDoc_Imp FROM CxpDoc").Rows(0)(0)))
     End Sub
 
     ''' <summary>
