@@ -2,8 +2,9 @@
 ''' Consulta de un catálogo de BDOpe. Con modStaRep = 1 (Reportes > Catálogos) sólo se consulta y se
 ''' imprime (Fijar_reporte); con modStaRep = 0 el renglón elegido deja su clave (Devolver) y la forma se
 ''' cierra ("" = no se eligió nada). Cada catálogo (frmCom_ConsultaCiudades, frmCom_ConsultarIvas,
-''' frmCom_ConsultaAlmacen, frmCom_ConsultaGrupos, frmCom_ConsultaSelecciones, frmCom_ConsultarAgrupaciones)
-''' da su consulta, columnas, títulos, reporte y variable.
+''' frmCom_ConsultaAlmacen, frmCom_ConsultaGrupos, frmCom_ConsultaSelecciones, frmCom_ConsultarAgrupaciones,
+''' frmCom_ConsultaInsumos, frmCom_ConsultaProveedores) da su consulta, columnas, títulos, reporte y
+''' variable; los que filtran además por tipo o grupo leen sus listas (Leer_listas) y amplían el filtro.
 ''' </summary>
 Public Class frmCom_ConsultaCatalogo
 
@@ -41,6 +42,7 @@ Public Class frmCom_ConsultaCatalogo
             dapCdx.SelectCommand = New SqlCommand(strConsulta, cnnBDOpe)
             datCdx = New DataTable("tblCdx")
             dapCdx.Fill(datCdx)
+            Leer_listas(cnnBDOpe)
             davCdx = datCdx.DefaultView
             grdCdx.DataSource = davCdx
             For intI As Integer = 0 To Math.Min(strTit.Length, grdCdx.Columns.Count) - 1
@@ -54,14 +56,25 @@ Public Class frmCom_ConsultaCatalogo
         End Try
     End Sub
 
+    Protected Overridable Sub Leer_listas(ByVal cnn As SqlConnection)
+        ' Las listas de los combos de filtro, con la conexión abierta; los catálogos sin combos no leen nada.
+    End Sub
+
     Private Sub txtBuscar_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtBuscar.TextChanged
-        ' Por el principio de la clave o por cualquier parte de la descripción.
-        Dim strTxt As String = Texto_filtro(txtBuscar.Text)
+        Aplicar_filtro()
+    End Sub
+
+    Protected Sub Aplicar_filtro()
         Try
-            davCdx.RowFilter = strCampoClave & " LIKE '" & strTxt & "%' OR " & strCampoDesc & " LIKE '%" & strTxt & "%'"
+            davCdx.RowFilter = Filtro(Texto_filtro(txtBuscar.Text))
         Catch ex As Exception
         End Try
     End Sub
+
+    Protected Overridable Function Filtro(ByVal strTxt As String) As String
+        ' Por el principio de la clave o por cualquier parte de la descripción.
+        Return strCampoClave & " LIKE '" & strTxt & "%' OR " & strCampoDesc & " LIKE '%" & strTxt & "%'"
+    End Function
 
     Private Function Texto_filtro(ByVal strTexto As String) As String
         ' Dobla las comillas y encierra entre corchetes los comodines de RowFilter ([, ], *, %).
