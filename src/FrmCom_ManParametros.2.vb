@@ -111,9 +111,10 @@ Partial Public Class frmCom_ManParametros
             Registra_seguridad()
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message.ToString)
+            Exit Sub
         End Try
-        ' The form closes whether or not saving or logging threw.
+        ' The form closes only when saving and logging did not throw.
         Me.Close()
     End Sub
     Private Sub DatosToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DatosToolStripButton.Click
@@ -277,7 +278,7 @@ Partial Public Class frmCom_ManParametros
             ' Cleanup runs on failure too, and the connection is closed after every lookup.
             cmdTipPol.Dispose()
             dapTipPol.Dispose()
-            darTipPol.Close()
+            If darTipPol IsNot Nothing Then darTipPol.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
