@@ -56,8 +56,8 @@ Public Class frmCom_AltaTipos
         modClaveTip = "" : strTip = "" : Msg_Error() : Inicializar_camposTxt() : ActivarInactivar_campos(False) : Cargar_CmbTip()
         Conexion_a_Contabilidad()
 
-        ' Needs at least one row from vwTipos; on an empty combo, setting index 0 throws.
-        cmbTip.SelectedIndex = 0
+        ' Index 0 is selected only when vwTipos gave at least one row.
+        If cmbTip.Items.Count > 0 Then cmbTip.SelectedIndex = 0
         Dim cdLogoSierra As claseLogoSierra
         Dim cls As New claseResizeForm
 
@@ -440,7 +440,9 @@ Public Class frmCom_AltaTipos
         Catch SqlEx As Exception
             MessageBox.Show(SqlEx.Message.ToString)
         Finally
-            cmdTip.Dispose() : dapTip.Dispose() : darTip.Close() : cnnBDOpe.Close() : cnnBDOpe.Dispose()
+            cmdTip.Dispose() : dapTip.Dispose()
+            If darTip IsNot Nothing Then darTip.Close()
+            cnnBDOpe.Close() : cnnBDOpe.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -460,10 +462,10 @@ Public Class frmCom_AltaTipos
                 strTip = "UPDATE OpeTip SET OpeTip_Des = " & PreparaStr(txtDesc.Text) & " ,OpeTip_CtaCnt = " & PreparaStr(strCtaContab) & " ,OpeTip_CtaDes = " & PreparaStr(lblDesc.Text) & " WHERE OpeTip_Cve = " & PreparaStr(txtCve.Text)
                 dapTip.UpdateCommand = New SqlCommand(strTip, cnnBDOpe)
                 strDatos = strTip
-                ' Actualiza_datos reports its own errors and does not rethrow. The audit entry
-                ' below is written whether or not the update succeeded.
+                ' Actualiza_datos reports its own errors and does not rethrow; it sets bolError. The audit entry
+                ' below is written only when the update succeeded.
                 Actualiza_datos()
-                strTipo = "M" : strActividad = "Modificación: Tipo, " & txtCve.Text & ", " & txtDesc.Text.Trim : Registra_seguridad() : Beep()
+                If Not bolError Then strTipo = "M" : strActividad = "Modificación: Tipo, " & txtCve.Text & ", " & txtDesc.Text.Trim : Registra_seguridad() : Beep()
             End If
         Catch exc As Exception
             MessageBox.Show(exc.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -498,12 +500,14 @@ Public Class frmCom_AltaTipos
         End Try
     End Sub
     Private Sub Actualiza_datos()
+        bolError = False
         Try
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
             cnnBDOpe.Open()
             cmdDatos = New SqlCommand(strDatos, cnnBDOpe)
             cmdDatos.ExecuteNonQuery()
         Catch exc As Exception
+            bolError = True
             MessageBox.Show(exc.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             cmdDatos.Dispose() : cnnBDOpe.Close() : cnnBDOpe.Dispose()
@@ -686,7 +690,9 @@ Public Class frmCom_AltaTipos
         Catch SqlEx As Exception
             MessageBox.Show(SqlEx.Message.ToString)
         Finally
-            cmdCuenta.Dispose() : dapCuenta.Dispose() : darCuenta.Close() : cnnBDCnt.Close() : cnnBDCnt.Dispose()
+            cmdCuenta.Dispose() : dapCuenta.Dispose()
+            If darCuenta IsNot Nothing Then darCuenta.Close()
+            cnnBDCnt.Close() : cnnBDCnt.Dispose()
         End Try
     End Sub
 #End Region
@@ -694,7 +700,7 @@ Public Class frmCom_AltaTipos
     ''' <summary>
     ''' strClave is the key without spaces, and its length gives the level: 8 for two segments, 12
     ''' for three, 16 for four. For each level the parent accounts are read in turn. strCtaContab is
-    ''' restored after each read, so lblDesc ends with the deepest parent name.
+    ''' restored after each read. lblDesc ends with the account's own name when it exists.
     ''' </summary>
     Private Sub Verifica_Cc()
         strClave = (txtCc1.Text.Trim & txtCc2.Text.Trim & txtCc3.Text.Trim & txtCc4.Text.Trim).Trim
@@ -731,6 +737,7 @@ Public Class frmCom_AltaTipos
         End Select
         ' Final read of the full key, which sets bolExisteCnt for the callers.
         Leer_CtaContab()
+        If bolExisteCnt Then lblDesc.Text = strDesc
     End Sub
     ''' <summary>
     ''' Rebuilds the spaced key from the digits. For example "11000001" becomes "1100 0001", and 16
@@ -773,6 +780,7 @@ Public Class frmCom_AltaTipos
     End Sub
     Private Sub Leer_NomCta()
         Try
+            strCtaM123 = Nothing
             cnnBDCntNomCta.ConnectionString = modstrcnnBDCnt
             cnnBDCntNomCta.Open()
             cmdNomCta = New SqlCommand(strNomCta, cnnBDCntNomCta)
