@@ -290,15 +290,20 @@ Partial Public Class frmCom_Compras
 
                 Try
                     mySmtpMail1.Send(myMail1)
-                    ' bolInter becomes True only after Send succeeds. Attachments are disposed
-                    ' only on that path.
+                    ' bolInter becomes True only after Send succeeds. The message and client are
+                    ' disposed on every path.
                     bolInter = True
                     myMail1.Attachments.Dispose()
                 Catch ex As Exception
                     MessageBox.Show(ex.Message.ToString)
+                Finally
+                    myMail1.Dispose()
+                    mySmtpMail1.Dispose()
                 End Try
             Catch ex As Exception
                 MessageBox.Show(ex.Message.ToString)
+            Finally
+                Data1.Dispose()
             End Try
 
         Catch ex As Exception
@@ -701,6 +706,7 @@ Partial Public Class frmCom_Compras
                     MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Iniciar_Forma()
                     bolStaErr = True
+                    Exit Sub
                 Else
                     ActivarInactivar_Insumo(True)
                     Focus_Insumo()
