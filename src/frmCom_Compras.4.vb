@@ -408,9 +408,16 @@ Partial Public Class frmCom_Compras
         Dim bol As Boolean = True
         Try
             decUni = CType(txtUni.Text, Decimal)
+            ErrorProv.SetError(txtUni, "")
         Catch ex As Exception
-            ' An unparseable cost becomes zero, because Nothing is 0 for a Decimal.
-            decUni = Nothing
+            ' A blank cost is zero; any other unparseable cost is reported and the line is not recorded.
+            If txtUni.Text.Trim <> "" Then
+                Beep()
+                ErrorProv.SetError(txtUni, "Debe indicar un costo unitario válido.")
+                txtUni.Focus()
+                Exit Sub
+            End If
+            decUni = 0
         End Try
         ' De dolares a pesos
         Call Tipo_de_Cambio()
@@ -455,15 +462,27 @@ Partial Public Class frmCom_Compras
                     decP = Nothing
                 End Try
 
-                Try
-                    decD = ((decDsc / (1 + (decPorIva / 100))) / decCan)
-                Catch ex As Exception
-                    decD = Nothing
-                End Try
+                If chkDscImp.Checked Then
+                    Try
+                        decD = ((decDsc / (1 + (decPorIva / 100))) / decCan)
+                    Catch ex As Exception
+                        decD = Nothing
+                    End Try
+                Else
+                    decD = decP * (decDsc / 100)
+                End If
 
                 decUni = decP - decD
             Else
-                decUni = decUni - (decDsc / decCan)
+                If chkDscImp.Checked Then
+                    Try
+                        decUni = decUni - (decDsc / decCan)
+                    Catch ex As Exception
+
+                    End Try
+                Else
+                    decUni = decUni * (1 - (decDsc / 100))
+                End If
             End If
             Dim decIeps As Decimal = Nothing
             ' IEPS is removed after VAT, from the already discounted base. 108 with 8% IEPS gives
