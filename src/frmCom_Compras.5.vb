@@ -99,6 +99,7 @@ Partial Public Class frmCom_Compras
             End If
 
         Catch Excep As System.Exception
+            MessageBox.Show(Excep.Message.ToString)
         Finally
             cmdDoc.Dispose()
             dapDoc.Dispose()
@@ -371,6 +372,8 @@ Partial Public Class frmCom_Compras
 
     End Sub
     Private Sub Leer_PorIeps(Optional ByVal claveIns As String = "")
+        Dim cmdIeps As SqlCommand = Nothing
+        Dim darIeps As SqlDataReader = Nothing
         Try
 
             cnnBDOpe3.ConnectionString = modstrcnnBDOpe
@@ -380,13 +383,13 @@ Partial Public Class frmCom_Compras
 
             strIns = "SELECT * FROM OpeIns WHERE OpeIns_Cve = " & PreparaStr(claveIns)
 
-            cmdIns = New SqlCommand(strIns, cnnBDOpe3)
+            cmdIeps = New SqlCommand(strIns, cnnBDOpe3)
             dapIns.SelectCommand = New SqlCommand(strIns, cnnBDOpe3)
-            darIns = cmdIns.ExecuteReader
-            If darIns.HasRows = True Then
-                If darIns.Read Then
+            darIeps = cmdIeps.ExecuteReader
+            If darIeps.HasRows = True Then
+                If darIeps.Read Then
                     Try
-                        strTabIeps = darIns.GetString(44)
+                        strTabIeps = darIeps.GetString(44)
                     Catch ex As Exception
                         ' A NULL tax code becomes "00" and is still looked up in the tax table.
                         strTabIeps = "00"
@@ -398,9 +401,9 @@ Partial Public Class frmCom_Compras
         Catch Excep As System.Exception
             MessageBox.Show(Excep.Message.ToString)
         Finally
-            cmdIns.Dispose()
+            If cmdIeps IsNot Nothing Then cmdIeps.Dispose()
             dapIns.Dispose()
-            darIns.Close()
+            If darIeps IsNot Nothing Then darIeps.Close()
             cnnBDOpe3.Close()
             cnnBDOpe3.Dispose()
         End Try
