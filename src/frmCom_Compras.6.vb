@@ -93,6 +93,7 @@ Partial Public Class frmCom_Compras
             End If
         Catch exc As Exception
             MessageBox.Show(exc.Message.ToString)
+            Exit Sub
         Finally
             'Liberación de recursos
             dapCdxIns.Dispose()
@@ -101,7 +102,7 @@ Partial Public Class frmCom_Compras
             cnnBDOpeCdxIns.Close()
             cnnBDOpeCdxIns.Dispose()
         End Try
-        ' Runs even if the read failed, using whatever davCdxIns already held.
+        ' Runs only when the read succeeded.
         Registra_Cdx()
     End Sub
 
@@ -178,8 +179,8 @@ Partial Public Class frmCom_Compras
                 If Mid(modVecCom, 173, 1) = "1" Or decFem > 1 Then
                     decCan = CDec(txtCan.Text) / decFem
                     txtCan.Text = decCan
-                    decUni = CDec(txtUni.Text) * decFem
-                    txtUni.Text = decUni
+                    decUni = decUni * decFem
+                    txtUni.Text = CDec(txtUni.Text) * decFem
                     decSur = decSur / decFem
                 End If
                 Registra_EnGrid()
@@ -195,7 +196,7 @@ Partial Public Class frmCom_Compras
         If davCdxIns.Count > 0 Then
             For intI = 0 To davCdxIns.Count - 1
                 Try
-                    dr1 = dasCdxIns.Tables("tabCdxIns").Rows(intI)
+                    dr1 = dasCdxIns.Tables("tblCdxIns").Rows(intI)
                     strClaveIns = dr1("aIns")
                     decTca = dr1("aTca")
                     ' Rates below 1, including zero, are treated as 1, so prices are never divided
@@ -405,7 +406,7 @@ Partial Public Class frmCom_Compras
             lblMsgBDCxp.Text = "Interfase a Cuentas por Pagar Inactivada." & "  " & modstrBDCxp & " sin conexión."
             ToolTip2.SetToolTip(lblMsgBDCxp, "Interfase a Cuentas por Pagar Inactivada." & Chr(13) & _
             "Sin conexión a la Base de Datos.")
-            ToolTip2.SetToolTip(PictureBox1, "Conexión a Cuentas por Pagar Inactivada.  " & Chr(13) & modstrBDCnt)
+            ToolTip2.SetToolTip(PictureBox1, "Conexión a Cuentas por Pagar Inactivada.  " & Chr(13) & modstrBDCxp)
             staCnxCxp = "0"
             lblBDCxp.ForeColor = Color.Red
         Else
@@ -413,7 +414,7 @@ Partial Public Class frmCom_Compras
             lblMsgBDCxp.Text = "Interfase a Cuentas por Pagar Activada." & "  " & modstrBDCxp & " con conexión."
             ToolTip2.SetToolTip(lblMsgBDCxp, "Interfase a Cuentas por Pagar Activada." & Chr(13) & _
             "Con conexión a la Base de Datos.")
-            ToolTip2.SetToolTip(PictureBox1, "Conexión a Cuentas por Pagar Activada. " & Chr(13) & modstrBDCnt)
+            ToolTip2.SetToolTip(PictureBox1, "Conexión a Cuentas por Pagar Activada. " & Chr(13) & modstrBDCxp)
             staCnxCxp = "1"
             lblBDCxp.ForeColor = Color.Green
         End If
@@ -425,7 +426,7 @@ Partial Public Class frmCom_Compras
              "La conexión a la Base de Datos está " & Chr(13) & _
              "inactivada en forma manual." & Chr(13) & _
             "Opción en parámetros.")
-            ToolTip2.SetToolTip(PictureBox1, "Conexión a Cuentas por Pagar Inactivada. Manual. " & Chr(13) & modstrBDCnt)
+            ToolTip2.SetToolTip(PictureBox1, "Conexión a Cuentas por Pagar Inactivada. Manual. " & Chr(13) & modstrBDCxp)
             staCnxCxp = "0"
             lblBDCxp.ForeColor = Color.Red
         End If
