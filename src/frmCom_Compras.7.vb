@@ -17,6 +17,7 @@ Partial Public Class frmCom_Compras
 
 #Region "Inicio variables y procesos de la funcionalidad del Grid"
     Dim strNumRem As String
+    Private bolErrPre As Boolean
 
 #End Region
 
@@ -121,6 +122,7 @@ Sigue:
                     banOc = 1
                     intTip = 1
                     Proceso_CargarPresupuesto()
+                    If bolErrPre Then GoTo Sigue
                     If davCdx.Count = 0 Then
                         MessageBox.Show("El presupuesto " & Mid(modClave, 5, 6) & "," & Chr(13) & "ya fué surtido totalmente.", "Status", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         strFac = txtFac.Text
@@ -306,6 +308,7 @@ Sigue:
 
 
     Private Sub Proceso_CargarPresupuesto()
+        bolErrPre = False
         Try
             strClave = modClave
             Leer_Presupuesto()
@@ -315,10 +318,12 @@ Sigue:
             ' and the dollar conversion below depends on that choice.
             Registra_Cdx2()
             If radD.Checked Then Convierte_a_Dolares()
-            ' Any error while loading is swallowed, so a failed load leaves whatever was already
-            ' filled in.
+            ' Any error while loading is reported and flagged in bolErrPre, and a failed load leaves
+            ' whatever was already filled in.
             Calcula_total()
         Catch ex As Exception
+            bolErrPre = True
+            MessageBox.Show(ex.Message.ToString)
         End Try
     End Sub
 
