@@ -63,6 +63,7 @@ Partial Public Class frmCom_Compras
             ' Otherwise aExt is read from the row.
             If Mid(modVecCom, 125, 1) = "1" Then
                 Leer_Ins3()
+                txtUni.Text = decUni
             Else
                 Try
                     decExt = dr3.Item("aExt")
