@@ -337,6 +337,7 @@ Partial Public Class frmCom_ConsultarCompras
 
         'CREACION DEL ARCHIVO
         FileOpen(1, strArch, OpenMode.Output, OpenAccess.Default)
+        Try
         ' File number 1, opened just above, stays open until FileClose after the document loop.
         ' Grabar_ErrorPed writes to the same number, so it may only run inside that span. Pass 1
         ' writes the title with the date range; pass 2 writes a blank line and then the column
@@ -375,7 +376,7 @@ Partial Public Class frmCom_ConsultarCompras
 
         For intJ = 0 To davCdx.Count - 1
             PBar1.PerformStep()
-            dr1 = dasCdx.Tables("tabCdx").Rows(intJ)
+            dr1 = davCdx(intJ).Row
             Try
                 ' Each field read is wrapped, so a DBNull or missing column falls back to empty
                 ' text, today's date, an exchange rate of 0 or currency "0".
@@ -448,7 +449,7 @@ Partial Public Class frmCom_ConsultarCompras
             Catch ex As Exception
                 decIvaMov = 0
             End Try
-            If strMon = "1" Then
+            If strMon = "1" AndAlso decTc <> 0 Then
                 ' When strMon is "1", only the document VAT is divided by the exchange rate aTca;
                 ' the line VAT from vwMov is compared as it comes. For example, 160.00 with aTca
                 ' 20 gives 8.00.
@@ -468,11 +469,13 @@ Partial Public Class frmCom_ConsultarCompras
                 bolError = True
             End If
         Next
-        FileClose(1)
+        Finally
+            FileClose(1)
+            cnnBDSum.Close()
+            cnnBDSum.Dispose()
+        End Try
 
         PBar1.Visible = False
-        cnnBDSum.Close()
-        cnnBDSum.Dispose()
         If bolError = True Then
             Beep()
             Exhibe_reporte()
@@ -549,9 +552,9 @@ Partial Public Class frmCom_ConsultarCompras
         strLinea = strLinea & strNum & ","
         strLinea = strLinea & strNomPrv & ","
         ' Each amount is right-aligned in 9 characters, so the text "16.00" gets 4 leading spaces.
-        strLinea = strLinea & StrDup(9 - Len(decIvaDoc.ToString.Trim), " ") & decIvaDoc.ToString.Trim & ","
-        strLinea = strLinea & StrDup(9 - Len(decIvaMov.ToString.Trim), " ") & decIvaMov.ToString.Trim & ","
-        strLinea = strLinea & StrDup(9 - Len(decIvaDif.ToString.Trim), " ") & decIvaDif.ToString.Trim
+        strLinea = strLinea & StrDup(Max(0, 9 - Len(decIvaDoc.ToString.Trim)), " ") & decIvaDoc.ToString.Trim & ","
+        strLinea = strLinea & StrDup(Max(0, 9 - Len(decIvaMov.ToString.Trim)), " ") & decIvaMov.ToString.Trim & ","
+        strLinea = strLinea & StrDup(Max(0, 9 - Len(decIvaDif.ToString.Trim)), " ") & decIvaDif.ToString.Trim
 
         Try
             Print(1, strLinea)
