@@ -487,7 +487,7 @@ Partial Public Class frmCom_ConsultarCompras
         Finally
             cmdGpo.Dispose()
             dapGpo.Dispose()
-            darGpo.Close()
+            If Not darGpo Is Nothing Then darGpo.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -518,7 +518,7 @@ Partial Public Class frmCom_ConsultarCompras
         Finally
             cmdSel.Dispose()
             dapSel.Dispose()
-            darSel.Close()
+            If Not darSel Is Nothing Then darSel.Close()
             cnnBDOpeSel.Close()
             cnnBDOpeSel.Dispose()
         End Try
