@@ -435,7 +435,7 @@ Siguiente2:
         Finally
             cmdIns.Dispose()
             dapIns.Dispose()
-            darIns.Close()
+            If darIns IsNot Nothing Then darIns.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
