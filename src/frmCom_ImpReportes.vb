@@ -992,7 +992,7 @@ Public Class frmCom_ImpReportes
 
                     ' The ninth character of modVecCom decides. "1" keeps the order on screen and
                     ' saves the PDF. Anything else prints one copy, saves the PDF and closes.
-                    ' Crear_Pdf swallows its own errors, so a failed save never reaches the Catch
+                    ' Crear_Pdf reports its own errors, so a failed save never reaches the Catch
                     ' below.
                     If Mid(modVecCom, 9, 1) = "1" Then
                         CrystalReportViewer1.ReportSource = cyrReporte37
@@ -1495,9 +1495,8 @@ Public Class frmCom_ImpReportes
     ''' <summary>
     ''' Writes the current order report to a PDF named after mFac, mFec and the supplier name in
     ''' mCli, in a folder for the current year under mPathOrdCom. Only modRep 37 reaches the Export
-    ''' call. For any other value the options are set on cyrReporte37, but no file is written. Every
-    ''' error in the export block is swallowed, so a failed export shows no message and the caller
-    ''' carries on as if it worked.
+    ''' call. For any other value the options are set on cyrReporte37, but no file is written. An
+    ''' error in the export block is shown in a message box, and the caller then carries on.
     ''' </summary>
     Private Sub Crear_Pdf()
         ' mCli is cleaned in place, so the shared value stays cleaned after this call. Cleaning a
@@ -1572,6 +1571,7 @@ Public Class frmCom_ImpReportes
                     cyrReporte37.Export()
             End Select
         Catch ex As Exception
+            MessageBox.Show("Error al crear PDF:" & Err.Number & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Stop)
         End Try
     End Sub
     ''' <summary>
