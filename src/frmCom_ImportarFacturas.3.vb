@@ -129,7 +129,7 @@ Partial Public Class frmCom_ImportarFacturas
             Case 2
                 strLinea = strLinea & strFol2
                 strLinea = strLinea & "^" & strEmp2
-                strLinea = strLinea & ">" & strCom2
+                strLinea = strLinea & "^" & strCom2
                 strLinea = strLinea & "^" & strFac2
                 strLinea = strLinea & "^" & strFec2
                 strLinea = strLinea & "^" & strIns2
@@ -151,8 +151,9 @@ Partial Public Class frmCom_ImportarFacturas
         ' The label is 150 by 150 pixels and is written in PNG format.
         writer.Options.Height = 150
         writer.Options.Width = 150
-        Dim bm As Bitmap = writer.Write(str)
-        bm.Save(mPathBmp & "\" & mQrCodeJpg, System.Drawing.Imaging.ImageFormat.Png)
+        Using bm As Bitmap = writer.Write(str)
+            bm.Save(mPathBmp & "\" & mQrCodeJpg, System.Drawing.Imaging.ImageFormat.Png)
+        End Using
     End Sub
 
     Private Sub Cargar_Imagen()
@@ -453,7 +454,11 @@ Partial Public Class frmCom_ImportarFacturas
             modMoneda = "DOLARES"
         End If
         modDecIva = decTotIva
-        modDecTca = CDec(txtTca.Text)
+        Try
+            modDecTca = CDec(txtTca.Text)
+        Catch ex As Exception
+            modDecTca = 0
+        End Try
         modAloDes = lblAlm.Text.Trim
         modStaRei = "R"
         mTipFacRep = cmbTipoFac.SelectedIndex.ToString
