@@ -5,6 +5,8 @@ Imports System.Math
 Partial Public Class frmCom_ManBorFac
     Inherits System.Windows.Forms.Form
 
+    Private bolErrPrvCorp As Boolean
+
     ''' <summary>
     ''' Runs every step the screen needs before first use. The order matters: parameters and flags
     ''' are read before the grids are filled, and the grids are filled before the databases are
@@ -166,7 +168,7 @@ Partial Public Class frmCom_ManBorFac
 
     End Sub
 
-    Private Sub grdDoc_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdDoc.Click, grdCdx.DoubleClick
+    Private Sub grdDoc_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdDoc.Click, grdDoc.DoubleClick
         ' CurrentRowIndex is -1 when the grid has no current row.
         If grdDoc.CurrentRowIndex = -1 Then Exit Sub
         Exhibe_Factura()
@@ -256,6 +258,7 @@ Partial Public Class frmCom_ManBorFac
                 ' Leer_PrvSvrCorp must run first, because the corporate check and
                 ' Borrar_CxpSvrCorp use the supplier number it looks up by RFC.
                 Leer_PrvSvrCorp()
+                If bolErrPrvCorp Then Exit Sub
                 Verificar_PagosCxpServCorp()
                 If bolPagos Then
                     MessageBox.Show("No se permite borrar el documento " & txtFac.Text.Trim() _
@@ -435,6 +438,7 @@ Partial Public Class frmCom_ManBorFac
             strNumPrvCorp = ""
             strNomPrvCorp = ""
             bolExistePrv = False
+            bolErrPrvCorp = False
 
             cnnBDOpePrv.ConnectionString = strcnnBDSvrCorpOpe
             cnnBDOpePrv.Open()
@@ -463,10 +467,12 @@ Partial Public Class frmCom_ManBorFac
             End If
 
         Catch ex As Exception
+            bolErrPrvCorp = True
+            MessageBox.Show(ex.Message.ToString)
         Finally
             cmdProveedores.Dispose()
             dapProveedores.Dispose()
-            darProveedores.Close()
+            If darProveedores IsNot Nothing Then darProveedores.Close()
             cnnBDOpePrv.Close()
             cnnBDOpePrv.Dispose()
         End Try
@@ -509,7 +515,7 @@ Partial Public Class frmCom_ManBorFac
 
     ''' <summary>
     ''' Only the existence of one matching row with aNat = "1" matters. bolPagos is set False first,
-    ''' so if the query fails the error is shown and bolPagos stays False.
+    ''' so if the query fails the error is shown and bolPagos is set True.
     ''' </summary>
     Private Sub Verificar_PagosCxp()
 
@@ -532,11 +538,12 @@ Partial Public Class frmCom_ManBorFac
             End If
 
         Catch ex As Exception
+            bolPagos = True
             MessageBox.Show(ex.Message.ToString)
         Finally
             cmdPag.Dispose()
             dapPag.Dispose()
-            darPag.Close()
+            If darPag IsNot Nothing Then darPag.Close()
             cnnBDCxpPag.Close()
             cnnBDCxpPag.Dispose()
         End Try
@@ -568,11 +575,12 @@ Partial Public Class frmCom_ManBorFac
             End If
 
         Catch ex As Exception
+            bolPagos = True
             MessageBox.Show(ex.Message.ToString)
         Finally
             cmdPag.Dispose()
             dapPag.Dispose()
-            darPag.Close()
+            If darPag IsNot Nothing Then darPag.Close()
             cnnBDCxpPag.Close()
             cnnBDCxpPag.Dispose()
         End Try
@@ -601,11 +609,12 @@ Partial Public Class frmCom_ManBorFac
             End If
 
         Catch ex As Exception
+            bolPagos = True
             MessageBox.Show(ex.Message.ToString)
         Finally
             cmdPag.Dispose()
             dapPag.Dispose()
-            darPag.Close()
+            If darPag IsNot Nothing Then darPag.Close()
             cnnBDCxpPag.Close()
             cnnBDCxpPag.Dispose()
         End Try
