@@ -24,7 +24,7 @@ Partial Public Class frmCom_ManBorFac
 
                     Try
                         ' strClaveIns ends up holding the item key of the last row read. A row
-                        ' whose key or price cannot be read is skipped without a message, and the
+                        ' whose key or price cannot be read is skipped with a message, and the
                         ' loop continues.
                         strClaveIns = dr1("aIns")
                         ' Each row's price is multiplied by decTca in place. Running this twice
@@ -32,6 +32,7 @@ Partial Public Class frmCom_ManBorFac
                         ' and then 3,062.50.
                         dr1("aUni") = dr1("aUni") * decTca
                     Catch exc As Exception
+                        MessageBox.Show(exc.Message.ToString)
                     End Try
 
                 Catch exc As Exception
@@ -351,11 +352,11 @@ Partial Public Class frmCom_ManBorFac
         '
         '----------------------------------
         Try
-            cnnBDOpePorIva.ConnectionString = modstrcnnBDOpe
-            cnnBDOpePorIva.Open()
+            cnnBDOpeIva.ConnectionString = modstrcnnBDOpe
+            cnnBDOpeIva.Open()
             strPorIva = "SELECT * FROM OpeIva WHERE OpeIva_Clave = " & PreparaStr(strTabIva)
-            cmdPorIva = New SqlCommand(strPorIva, cnnBDOpePorIva)
-            dapPorIva.SelectCommand = New SqlCommand(strPorIva, cnnBDOpePorIva)
+            cmdPorIva = New SqlCommand(strPorIva, cnnBDOpeIva)
+            dapPorIva.SelectCommand = New SqlCommand(strPorIva, cnnBDOpeIva)
             darPorIva = cmdPorIva.ExecuteReader
             If darPorIva.HasRows Then
                 If darPorIva.Read Then
@@ -375,8 +376,8 @@ Partial Public Class frmCom_ManBorFac
             cmdPorIva.Dispose()
             dapPorIva.Dispose()
             darPorIva.Close()
-            cnnBDOpePorIva.Close()
-            cnnBDOpePorIva.Dispose()
+            cnnBDOpeIva.Close()
+            cnnBDOpeIva.Dispose()
         End Try
 
     End Sub
@@ -519,9 +520,13 @@ Partial Public Class frmCom_ManBorFac
                         cmbTip.Text = "Compra"
                     End Try
 
-                    ' This read has no guard of its own. If it fails, every field below is skipped
-                    ' and the outer handler shows the error.
-                    lblPrv.Text = darDoc.GetString(5)
+                    ' If this read fails, the label is cleared and the fields below are still
+                    ' read.
+                    Try
+                        lblPrv.Text = darDoc.GetString(5)
+                    Catch exc As Exception
+                        lblPrv.Text = ""
+                    End Try
                     Try
                         txtPrv.Text = darDoc.GetString(3).Trim
                         Leer_Prv()
