@@ -309,6 +309,7 @@ Partial Public Class frmCom_ManBorFac
         intReg = davCdxIns.Count.ToString
         grdCdx.CurrentRowIndex = 0
         decTotSub = 0
+        decTotTot = 0
         For intI = 1 To intReg Step 1
             strClaveIns = davCdxIns.Item(grdCdx.CurrentRowIndex).Item("aIns")
             decTem = CDec(davCdxIns.Item(grdCdx.CurrentRowIndex).Item("aCan")) * CDec(davCdxIns.Item(grdCdx.CurrentRowIndex).Item("aUni"))
