@@ -106,7 +106,7 @@ Partial Public Class frmCom_ManCtaIva
                 End Select
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub mnuConCatCta2_Click(sender As Object, e As EventArgs) Handles mnuConCatCta2.Click
