@@ -130,6 +130,7 @@ Partial Public Class frmCom_ManCtaIva
             ' Nothing.
             strCtaM123 = cmdNomCta.ExecuteScalar
         Catch ex As Exception
+            strCtaM123 = Nothing
             MessageBox.Show(ex.Message.ToString)
         Finally
             cmdNomCta.Dispose()
@@ -163,7 +164,7 @@ Partial Public Class frmCom_ManCtaIva
         Finally
             cmdCuenta.Dispose()
             dapCuenta.Dispose()
-            darCuenta.Close()
+            If darCuenta IsNot Nothing Then darCuenta.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -348,7 +349,7 @@ Partial Public Class frmCom_ManCtaIva
         Finally
             cmdNivInf.Dispose()
             dapNivInf.Dispose()
-            darNivInf.Close()
+            If darNivInf IsNot Nothing Then darNivInf.Close()
             cnnBDCnt2.Close()
             cnnBDCnt2.Dispose()
         End Try
@@ -441,10 +442,10 @@ Partial Public Class frmCom_ManCtaIva
     End Sub
 
     Private Function ValidaCtaContab() As Boolean
-        ' Only three boxes are joined here. Trim drops the trailing spaces of empty boxes, so
+        ' All four boxes are joined here. Trim drops the trailing spaces of empty boxes, so
         ' "1105" alone gives length 4. A gap such as an empty second box gives length 10 and falls
         ' to Case Else.
-        strCtaContab = (txtCc1.Text & " " & txtCc2.Text & " " & txtCc3.Text).Trim
+        strCtaContab = (txtCc1.Text & " " & txtCc2.Text & " " & txtCc3.Text & " " & txtCc4.Text).Trim
         Select Case Len(strCtaContab)
             ' Every Exhibe_* call overwrites strCtaM123, so only the deepest level read decides
             ' whether the account exists.
