@@ -268,6 +268,7 @@ Partial Public Class frmCom_ManCtaIva
             End Select
 
         Catch ex As System.Exception
+            MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -474,6 +475,7 @@ Partial Public Class frmCom_ManCtaIva
                     strCtaM123 = ""
             End Select
         Catch ex As System.Exception
+            MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
