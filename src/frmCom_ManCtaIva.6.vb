@@ -66,6 +66,7 @@ Partial Public Class frmCom_ManCtaIva
         Try
             Dim frm As New frmCom_CatCtaDesMay
             frm.ShowDialog()
+            frm.Dispose()
             If modClaveCnt = "" Then
                 Me.txtCc1c.Focus()
             Else
@@ -105,6 +106,7 @@ Partial Public Class frmCom_ManCtaIva
                 End Select
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
@@ -258,6 +260,7 @@ Partial Public Class frmCom_ManCtaIva
             ' focus on the first box.
             If bolExisteRegistro Then Me.Close() Else Me.txtCc1.Focus()
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
