@@ -162,11 +162,14 @@ Public Class frmCom_ManDatGrl
 #Region "Exhibe_Ciudad"
 
     ''' <summary>
-    ''' When no city row matches, modCiu, modEdo and modPai keep their previous values, so the
-    ''' labels show the last city found.
+    ''' When no city row matches, modCiu, modEdo and modPai are cleared, so the labels show no
+    ''' city.
     ''' </summary>
     Private Sub Exhibe_Ciudad()
         modCveCiu = txtCiu.Text.Trim
+        modCiu = ""
+        modEdo = ""
+        modPai = ""
         Me.Leer_Ciudad()
         lblCiu.Text = modCiu.Trim
         lblEdo.Text = modEdo.Trim
@@ -305,8 +308,8 @@ Public Class frmCom_ManDatGrl
 #Region "Actualiza_datos"
 
     ''' <summary>
-    ''' Runs strDatos with parDatos, both set by the caller. Errors are shown and not rethrown, so
-    ''' the caller carries on after a failed update.
+    ''' Runs strDatos with parDatos, both set by the caller. Errors are shown and not rethrown;
+    ''' bolError is set so the caller can stop after a failed update.
     ''' </summary>
     Private Sub Actualiza_datos()
         Try
@@ -319,6 +322,7 @@ Public Class frmCom_ManDatGrl
             cmdDatos.ExecuteNonQuery()
         Catch ex As Exception
             MessageBox.Show("Error al actualizar datos:" & Err.Number & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            bolError = True
         Finally
             cmdDatos.Dispose()
             cnnBDOpe.Close()
@@ -333,6 +337,7 @@ Public Class frmCom_ManDatGrl
 
     Private Sub Grabar_parametros()
         Try
+            bolError = False
             modDom = txtDom.Text.Trim()
             modCol = txtCol.Text.Trim
             modCveCiu = txtCiu.Text.Trim
@@ -373,9 +378,10 @@ Public Class frmCom_ManDatGrl
 
             strDatos = strPrm
             Me.Actualiza_datos()
-            Beep()
+            If Not bolError Then Beep()
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            bolError = True
         Finally
             dapPrm.Dispose()
         End Try
@@ -595,6 +601,7 @@ Public Class frmCom_ManDatGrl
 
             If Me.ValidaCampos() = True Then
                 Grabar_parametros()
+                If bolError Then Exit Sub
                 strMsg = ""
                 strTipo = "M"
                 strActividad = "Modificación parámetros" & strMsg
