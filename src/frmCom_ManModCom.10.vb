@@ -189,7 +189,7 @@ Partial Public Class frmCom_ManModCom
                     ' and resets to 0 afterwards, not through intSel.
                     strClaveIns = davCdx.Item(grdCdx.CurrentRowIndex)("aIns").ToString.Trim
                     Call Leer_InsSel()
-                    If Mid(strVecSel, intClaveSel, 1) = "1" Then
+                    If bolExisteIns AndAlso Mid(strVecSel, intClaveSel, 1) = "1" Then
                         decCan = davCdx.Item(grdCdx.CurrentRowIndex)("aCan")
                         decUni = davCdx.Item(grdCdx.CurrentRowIndex)("aUni")
                         decFletes += decCan * decUni
@@ -200,7 +200,7 @@ Partial Public Class frmCom_ManModCom
                 cnnBDOpe.Close()
                 cnnBDOpe.Dispose()
             End If
-            If radD.Checked Then
+            If Not radP.Checked Then
                 decFletes *= decTca
             End If
         End If
@@ -410,14 +410,14 @@ Partial Public Class frmCom_ManModCom
         Call Leer_Selec()
 
         If strClaveSel = "" Then
-            intSel = 0
+            intClaveSel = 0
         Else
             Try
                 ' Val returns 0 for text that is not a number, and 0 means no item is treated as
                 ' freight.
                 intClaveSel = Val(strClaveSel)
             Catch ex As Exception
-                intSel = 0
+                intClaveSel = 0
             End Try
         End If
     End Sub
@@ -450,7 +450,7 @@ Partial Public Class frmCom_ManModCom
         Finally
             cmdSel.Dispose()
             dapSel.Dispose()
-            darSel.Close()
+            If darSel IsNot Nothing Then darSel.Close()
             cnnBDOpeSel.Close()
             cnnBDOpeSel.Dispose()
         End Try
