@@ -316,7 +316,7 @@ Partial Public Class frmCom_ManModCom
         Finally
             cmdZon.Dispose()
             dapZon.Dispose()
-            darZon.Close()
+            If darZon IsNot Nothing Then darZon.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
