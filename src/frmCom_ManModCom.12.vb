@@ -238,7 +238,7 @@ Partial Public Class frmCom_ManModCom
         Finally
             cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If Not darDoc Is Nothing Then darDoc.Close()
             cnnBDOpeDoc.Close()
             cnnBDOpeDoc.Dispose()
         End Try
@@ -269,7 +269,7 @@ Partial Public Class frmCom_ManModCom
         Finally
             cmdGpo.Dispose()
             dapGpo.Dispose()
-            darGpo.Close()
+            If Not darGpo Is Nothing Then darGpo.Close()
             cnnBDOpeGpo.Close()
             cnnBDOpeGpo.Dispose()
         End Try
