@@ -132,8 +132,13 @@ Partial Public Class frmCom_ManModCom
                                     decIvaImEx = decIvaDot(intJ)
                             End Select
                     End Select
-                    decVaTot = decVaTot + decSubDot(intJ)
-                    decIvaTot = decIvaTot + decIvaDot(intJ)
+                    If strTipTer = "05" Then
+                        decVaImTot = decVaImTot + decSubDot(intJ)
+                        decIvaImTot = decIvaImTot + decIvaDot(intJ)
+                    Else
+                        decVaTot = decVaTot + decSubDot(intJ)
+                        decIvaTot = decIvaTot + decIvaDot(intJ)
+                    End If
                 End If
             Next
         End If
