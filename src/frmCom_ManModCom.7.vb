@@ -92,7 +92,7 @@ Partial Public Class frmCom_ManModCom
             If davCdx2.Count > 0 Then
 
                 ' A voucher key that is not found in vwPol is cleared so it is not reused. A query
-                ' error also leaves bolPol False, which clears the key.
+                ' error sets bolPol True, so the key is kept.
                 Call Verificar_Poliza()
 
                 If bolPol = False Then
@@ -198,8 +198,8 @@ Partial Public Class frmCom_ManModCom
             cmdPag = New SqlCommand(strPag, cnnBDCxpPag)
             dapPag.SelectCommand = New SqlCommand(strPag, cnnBDCxpPag)
             darPag = cmdPag.ExecuteReader
-            ' bolPagos is True only when a vwCdx row of type "1" exists for this invoice and
-            ' supplier. It stays False on error.
+            ' bolPagos is True when a vwCdx row of type "1" exists for this invoice and
+            ' supplier, or when the query fails.
             If darPag.HasRows Then
                 If darPag.Read Then
                     bolPagos = True
@@ -207,11 +207,12 @@ Partial Public Class frmCom_ManModCom
             End If
 
         Catch ex As Exception
+            bolPagos = True
             MessageBox.Show(ex.Message.ToString)
         Finally
             cmdPag.Dispose()
             dapPag.Dispose()
-            darPag.Close()
+            If darPag IsNot Nothing Then darPag.Close()
             cnnBDCxpPag.Close()
             cnnBDCxpPag.Dispose()
 
@@ -238,11 +239,12 @@ Partial Public Class frmCom_ManModCom
             End If
 
         Catch ex As Exception
+            bolPol = True
             MessageBox.Show(ex.Message.ToString)
         Finally
             cmdPag.Dispose()
             dapPag.Dispose()
-            darPag.Close()
+            If darPag IsNot Nothing Then darPag.Close()
             cnnBDCxpPag.Close()
             cnnBDCxpPag.Dispose()
 
@@ -301,7 +303,7 @@ Partial Public Class frmCom_ManModCom
 
         strFechaG2 = Format(datVen.Date, "yyyyMMdd").ToString
 
-
+        Dim bolOk As Boolean = False
         Try
             ' There is no column list, so the values must stay in the table's column order.
             strDoc = "INSERT INTO CxpDoc VALUES (" & _
@@ -323,6 +325,7 @@ Partial Public Class frmCom_ManModCom
             strDatos = strDoc
 
             Actualiza_datosCxp()
+            bolOk = Not bolErrCxp
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
@@ -331,6 +334,7 @@ Partial Public Class frmCom_ManModCom
 
         ' Grabar_CdxCxp reuses strClaveCxp, strFechaG, strFechaG2 and modTipCxp set above, so it
         ' must run after this point.
+        If Not bolOk Then Exit Sub
         Call Grabar_CdxCxp()
 
     End Sub
@@ -448,12 +452,15 @@ Partial Public Class frmCom_ManModCom
 
     End Sub
 
+    Private bolErrCxp As Boolean
+
     ''' <summary>
     ''' This executes whatever is in strDatos, so callers must set it first. The command objects
     ''' assigned to the adapters are not what runs here.
     ''' </summary>
     Private Sub Actualiza_datosCxp()
 
+        bolErrCxp = False
         Try
             cnnBDCxp.ConnectionString = modstrcnnBDCxp
             cnnBDCxp.Open()
@@ -461,7 +468,8 @@ Partial Public Class frmCom_ManModCom
             cmdDatos.ExecuteNonQuery()
 
         Catch ex As Exception
-            ' Errors are shown and not rethrown, so the caller goes on with its next step.
+            ' Errors are shown and not rethrown; bolErrCxp records them for the caller.
+            bolErrCxp = True
             MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             cmdDatos.Dispose()
