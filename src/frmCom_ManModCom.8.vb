@@ -49,6 +49,13 @@ Partial Public Class frmCom_ManModCom
         ErrorProv.SetError(txtFac, "")
         ' Validar Proveedor y Generar Clave Mov
         Leer_Prv()
+        If Not bolExistePrv Then
+            Beep()
+            ErrorProv.SetError(txtPrv, "No existe el proveedor")
+            txtPrv.Focus()
+            Return False
+        End If
+        ErrorProv.SetError(txtPrv, "")
         'Validar Iva
         If Not chkIva.Checked Then
 
@@ -356,10 +363,10 @@ Partial Public Class frmCom_ManModCom
                     Catch ex As Exception
                     End Try
                     Try
-                        ' If this column fails, strCtaAlm keeps the value from an earlier read,
-                        ' and strCta copies it.
+                        ' If this column fails, strCtaAlm is left empty, and strCta copies it.
                         strCtaAlm = darAlm.GetString(2).Trim    'Cuenta
                     Catch ex As Exception
+                        strCtaAlm = ""
                     End Try
                     strCta = strCtaAlm
                     Try
@@ -393,11 +400,13 @@ Partial Public Class frmCom_ManModCom
             If darIva.HasRows Then
                 If darIva.Read Then
                     Try
-                        ' If the rate cannot be read, decPiv and lblIva keep their earlier values
-                        ' while bolExisteIva still becomes True.
+                        ' If the rate cannot be read, decPiv is set to zero while bolExisteIva
+                        ' still becomes True.
                         decPiv = darIva.GetDecimal(1)                   'Iva
                         lblIva.Text = Format(decPiv, "###0.0000")
                     Catch ex As Exception
+                        decPiv = 0
+                        lblIva.Text = Format(decPiv, "###0.0000")
                     End Try
                     Try
                         strDiot = darIva.GetString(2)                   'Tipo DIOT
@@ -421,6 +430,7 @@ Partial Public Class frmCom_ManModCom
     'Leer Iva
     Private Sub Leer_PorIva()
         Try
+            decPorIva = 0
             cnnBDOpePorIva.ConnectionString = modstrcnnBDOpe
             cnnBDOpePorIva.Open()
             strPorIva = "SELECT * FROM OpeIva WHERE OpeIva_Clave = " & PreparaStr(strTabIva)
@@ -490,7 +500,11 @@ Partial Public Class frmCom_ManModCom
                     Leer_Ciudad()
                     ' The label shows city, then state, for example "Toluca, México". modCiu takes
                     ' the same text.
-                    lblCiu.Text = lblCiu.Text.Trim & ", " & strEdo
+                    If bolExisteCiu Then
+                        lblCiu.Text = lblCiu.Text.Trim & ", " & strEdo
+                    Else
+                        lblCiu.Text = ""
+                    End If
                     modCiu = lblCiu.Text.Trim
                     Try
                         strTipTer = darProveedores.GetString(14).Trim  'Tipo Tercero
