@@ -48,7 +48,7 @@ Partial Public Class frmCom_ManParametros
         Finally
             cmdAlm.Dispose()
             dapAlm.Dispose()
-            darAlm.Close()
+            If darAlm IsNot Nothing Then darAlm.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -87,7 +87,7 @@ Partial Public Class frmCom_ManParametros
         Finally
             cmdIva.Dispose()
             dapIva.Dispose()
-            darIva.Close()
+            If darIva IsNot Nothing Then darIva.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -340,6 +340,8 @@ Partial Public Class frmCom_ManParametros
     Private Sub chkTabApl_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkTabApl.CheckedChanged
         If chkTabApl.Checked Then
             chkTabApl3.Checked = False
+        Else
+            chkTabApl2.Checked = False
         End If
     End Sub
 
@@ -353,7 +355,7 @@ Partial Public Class frmCom_ManParametros
     End Sub
 
     Private Sub chkTabApl3_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkTabApl3.CheckedChanged
-        ' Option 3 excludes both others. Unchecking them does not trigger anything further.
+        ' Option 3 excludes both others. Unchecking option 1 also clears option 2.
         If chkTabApl3.Checked Then
             chkTabApl.Checked = False
             chkTabApl2.Checked = False
@@ -521,7 +523,7 @@ Partial Public Class frmCom_ManParametros
         Finally
             cmdCli.Dispose()
             dapCli.Dispose()
-            darCli.Close()
+            If darCli IsNot Nothing Then darCli.Close()
             cnnBDOpeCli.Close()
             cnnBDOpeCli.Dispose()
         End Try
@@ -552,7 +554,7 @@ Partial Public Class frmCom_ManParametros
         Finally
             cmdPrv.Dispose()
             dapPrv.Dispose()
-            darPrv.Close()
+            If darPrv IsNot Nothing Then darPrv.Close()
             cnnBDOpePrv.Close()
             cnnBDOpePrv.Dispose()
         End Try
@@ -706,7 +708,7 @@ Partial Public Class frmCom_ManParametros
         Finally
             cmdIns.Dispose()
             dapIns.Dispose()
-            darIns.Close()
+            If darIns IsNot Nothing Then darIns.Close()
             cnnBDOpeIns.Close()
             cnnBDOpeIns.Dispose()
         End Try
