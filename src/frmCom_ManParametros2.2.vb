@@ -60,9 +60,10 @@ Partial Public Class frmCom_ManParametros2
             Registra_seguridad()
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Hand)
+            Exit Sub
         End Try
-        ' The form closes even when saving or auditing throws. Those errors are discarded without
-        ' a message.
+        ' When saving or auditing throws, the error is shown and the form stays open.
         Me.Close()
     End Sub
 
