@@ -45,7 +45,7 @@ Partial Public Class frmCom_ManParametros2
         Finally
             cmdIva.Dispose()
             dapIva.Dispose()
-            darIva.Close()
+            If darIva IsNot Nothing Then darIva.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -237,7 +237,7 @@ Partial Public Class frmCom_ManParametros2
         Finally
             cmdCnt.Dispose()
             dapCnt.Dispose()
-            darCnt.Close()
+            If darCnt IsNot Nothing Then darCnt.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -474,7 +474,7 @@ Partial Public Class frmCom_ManParametros2
         Finally
             cmdCli.Dispose()
             dapCli.Dispose()
-            darCli.Close()
+            If darCli IsNot Nothing Then darCli.Close()
             cnnBDOpeCli.Close()
             cnnBDOpeCli.Dispose()
         End Try
@@ -510,7 +510,7 @@ Partial Public Class frmCom_ManParametros2
         Finally
             cmdPrv.Dispose()
             dapPrv.Dispose()
-            darPrv.Close()
+            If darPrv IsNot Nothing Then darPrv.Close()
             cnnBDOpePrv.Close()
             cnnBDOpePrv.Dispose()
         End Try
@@ -671,7 +671,7 @@ Partial Public Class frmCom_ManParametros2
         Finally
             cmdIns.Dispose()
             dapIns.Dispose()
-            darIns.Close()
+            If darIns IsNot Nothing Then darIns.Close()
             cnnBDOpeIns.Close()
             cnnBDOpeIns.Dispose()
         End Try
