@@ -35,7 +35,7 @@ Public Class frmCom_ManPeriodo
 
     '---Para cargar los datos principales
     Private Sub Leer_Parametros()
-        ' Stays False when no row matches the key or reading it fails.
+        ' Stays False when no row matches the key or the query fails.
         bolExisteRegistro = False
         Try
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
@@ -51,6 +51,7 @@ Public Class frmCom_ManPeriodo
 
             If darOpe.HasRows = True Then
                 If darOpe.Read() Then
+                    bolExisteRegistro = True
                     Try
                         ' Column 7 holds the month, padded to two digits, e.g. "3" becomes "03".
                         ' Setting cmbMes also runs its SelectedIndexChanged handler, which
@@ -59,7 +60,6 @@ Public Class frmCom_ManPeriodo
                         modMesOpe = StrDup(2 - Len(modMesOpe.Trim), "0") & modMesOpe.Trim
                         cmbMes.SelectedIndex = Val(modMesOpe) - 1
                         nupMes.Value = Val(modMesOpe)
-                        bolExisteRegistro = True
                     Catch ex As Exception
                         MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
@@ -82,8 +82,8 @@ Public Class frmCom_ManPeriodo
 
     '--- Actualiza la fuente de datos ----
     Private Sub Actualiza_datos(ByVal ParamArray prmDatos() As SqlParameter)
-        ' Runs strDatos, so callers must set it first. Errors are shown here and not rethrown, so
-        ' the caller goes on to Beep and the audit entry.
+        ' Runs strDatos, so callers must set it first. Errors are shown here and rethrown, so
+        ' the caller skips Beep and the audit entry.
         Try
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
             cnnBDOpe.Open()
@@ -92,6 +92,7 @@ Public Class frmCom_ManPeriodo
             cmdDatos.ExecuteNonQuery()
         Catch ex As Exception
             MessageBox.Show("Error al actualizar datos:" & Err.Number & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         Finally
             cmdDatos.Dispose()
             cnnBDOpe.Close()
@@ -104,6 +105,10 @@ Public Class frmCom_ManPeriodo
     Private Sub Grabar_parametros()
         '---Grabar la informacion del formato
         Try
+            If Not bolExisteRegistro OrElse cmbMes.SelectedIndex < 0 Then
+                MessageBox.Show("No hay período válido para grabar", "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Throw New InvalidOperationException("No hay período válido para grabar")
+            End If
             strPrm = "UPDATE OpePrm SET OpePrm_Per = @Per WHERE OpePrm_Cve = @Cve"
             dapOpe.UpdateCommand = New SqlCommand(strPrm, cnnBDOpe)
 
@@ -113,7 +118,7 @@ Public Class frmCom_ManPeriodo
             Beep()
 
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         Finally
             dapOpe.Dispose()
         End Try
