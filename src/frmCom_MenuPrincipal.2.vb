@@ -40,7 +40,7 @@ Partial Public Class frmCom_MenuPrincipal
         Finally
 
             cmdDatos.Dispose()
-            darTemp.Close()
+            If darTemp IsNot Nothing Then darTemp.Close()
             cnnBDSEG.Close()
             cnnBDSEG.Dispose()
 
@@ -228,7 +228,7 @@ Partial Public Class frmCom_MenuPrincipal
         Finally
 
             cmdDatos.Dispose()
-            darTemp.Close()
+            If darTemp IsNot Nothing Then darTemp.Close()
             cnnBDSEG.Close()
             cnnBDSEG.Dispose()
 
