@@ -88,8 +88,12 @@ Partial Public Class frmCom_MenuPrincipal
         ' why the corner order filled above must stay as it is.
         ReDim Preserve ptosPrinc(0 To 2)
         g.DrawImage(bitImagen, ptosPrinc)
+        g.Dispose()
+        bitImagen.Dispose()
 
+        Dim imgAnterior As Image = PicLogo.Image
         PicLogo.Image = bitImagen2
+        If imgAnterior IsNot Nothing AndAlso imgAnterior IsNot PicLogoF.Image Then imgAnterior.Dispose()
         ' After the 360-degree frame intIr is 361. The timer stops and the counter resets so
         ' Timer2 can start the next turn from 1 degree.
         If intIr > 360 Then
