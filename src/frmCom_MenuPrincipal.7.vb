@@ -265,8 +265,8 @@ Partial Public Class frmCom_MenuPrincipal
                 "dbo.OpePrv ON dbo.OpeDoc.OpeDoc_Num = dbo.OpePrv.OpePrv_Cve" & _
                 " WHERE     (dbo.OpeDoc.OpeDoc_Fec >= @FechaInicio) and (dbo.OpeDoc.OpeDoc_Fec <= @FechaFinal)" & _
                 " GROUP BY dbo.OpeDoc.OpeDoc_Num, dbo.OpeDoc.OpeDoc_Nom, dbo.OpeDoc.OpeDoc_Tip, dbo.OpePrv.OpePrv_Gpo" & _
-                " HAVING (dbo.OpeDoc.OpeDoc_Tip = @Tip1) and (dbo.OpePrv.OpePrv_Gpo  = @Gpo)" & _
-                " or (dbo.OpeDoc.OpeDoc_Tip = @Tip2)" & _
+                " HAVING ((dbo.OpeDoc.OpeDoc_Tip = @Tip1) or (dbo.OpeDoc.OpeDoc_Tip = @Tip2))" & _
+                " and (dbo.OpePrv.OpePrv_Gpo  = @Gpo)" & _
                 " SELECT    " & _
                 "#vwResPrv.aNum, " & _
                 "aNom, " & _
@@ -304,8 +304,8 @@ Partial Public Class frmCom_MenuPrincipal
                 "dbo.OpePrv ON dbo.OpeDoc.OpeDoc_Num = dbo.OpePrv.OpePrv_Cve" & _
                 " WHERE     (dbo.OpeDoc.OpeDoc_Fec >= @FechaInicio) and (dbo.OpeDoc.OpeDoc_Fec <= @FechaFinal)" & _
                 " GROUP BY dbo.OpeDoc.OpeDoc_Num, dbo.OpeDoc.OpeDoc_Nom, dbo.OpeDoc.OpeDoc_Tip, dbo.OpePrv.OpePrv_Gpo" & _
-                " HAVING (dbo.OpeDoc.OpeDoc_Tip = @Tip1) and (dbo.OpePrv.OpePrv_Gpo  = @Gpo)" & _
-                " or (dbo.OpeDoc.OpeDoc_Tip = @Tip2)" & _
+                " HAVING ((dbo.OpeDoc.OpeDoc_Tip = @Tip1) or (dbo.OpeDoc.OpeDoc_Tip = @Tip2))" & _
+                " and (dbo.OpePrv.OpePrv_Gpo  = @Gpo)" & _
                 " SELECT    " & _
                 "#vwResPrv.aNum, " & _
                 "aNom, " & _
