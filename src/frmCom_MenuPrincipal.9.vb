@@ -65,7 +65,7 @@ Partial Public Class frmCom_MenuPrincipal
             ' Mid(CurDir(), 1, 2) keeps the drive of the current directory, e.g. "C:" from
             ' "C:\Apps". Write failures are swallowed.
             objStreamWriter = My.Computer.FileSystem.OpenTextFileWriter(Mid(CurDir(), 1, 2) & "\SierraDocs\User.dat", False)
-            strLinea = modClaveUsuario & Now.ToShortDateString & modNombreUsuarioAcceso
+            strLinea = modClaveUsuario & Now.ToShortDateString.PadRight(10) & modNombreUsuarioAcceso
             objStreamWriter.WriteLine(strLinea)
             objStreamWriter.Close()
         Catch ex As Exception
