@@ -134,6 +134,7 @@ Public Class frmCom_Parametros
             cmdDatos.ExecuteNonQuery()
         Catch exError As Exception
             MessageBox.Show("Error al actualizar datos:" & Err.Number & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         Finally
             cmdDatos.Dispose()
             cnnBDOpe.Close()
@@ -154,12 +155,11 @@ Public Class frmCom_Parametros
             dapOpe.UpdateCommand() = New SqlCommand(strPrm, cnnBDOpe)
             strDatos = strPrm
             Actualiza_datos()
-            ' Redisplays from modVecCom, which already holds the new flag even when
-            ' Actualiza_datos reports an error.
+            ' Redisplays from modVecCom, which already holds the new flag.
             Exhibe_parametros()
             Beep()
         Catch exError As Exception
-            MessageBox.Show(exError.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         Finally
             dapOpe.Dispose()
         End Try
