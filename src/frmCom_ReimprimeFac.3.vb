@@ -582,9 +582,13 @@ Partial Public Class frmCom_ReimprimeFac
                     ' own connection.
                     Leer_Ciudad()
 
-                    ' If the city is not found, lblCiu and strEdo keep their previous values. City
+                    ' If the city is not found, lblCiu is cleared. City
                     ' "A" and state "B" give "A, B", and an empty state gives "A, ".
-                    lblCiu.Text = lblCiu.Text.Trim & ", " & strEdo
+                    If bolExisteCiu Then
+                        lblCiu.Text = lblCiu.Text.Trim & ", " & strEdo
+                    Else
+                        lblCiu.Text = ""
+                    End If
                     ' The joined city text is also kept in modCiu, outside this form.
                     modCiu = lblCiu.Text.Trim
                     bolExistePrv = True
