@@ -63,7 +63,11 @@ Partial Public Class frmCom_ReimprimeFac
                         cmbTip.Text = "Compra"
                     End Try
 
-                    lblPrv.Text = darDoc.GetString(5)
+                    Try
+                        lblPrv.Text = darDoc.GetString(5)
+                    Catch ex As Exception
+                        lblPrv.Text = ""
+                    End Try
                     Try
                         txtPrv.Text = darDoc.GetString(3).Trim
                         ' Leer_Prv runs only when the supplier key was read. If the read or
@@ -234,7 +238,7 @@ Partial Public Class frmCom_ReimprimeFac
         Finally
             cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -589,7 +593,7 @@ Partial Public Class frmCom_ReimprimeFac
                         dr1.Item("aSub") = decSub
                         ' A failure in this block is swallowed for this document only, so the
                         ' remaining documents are still processed.
-                        dr1.Item("aTot") = decSub + dr1.Item("aIva") + dr1.Item("aIep")
+                        dr1.Item("aTot") = decSub + If(IsDBNull(dr1.Item("aIva")), 0D, dr1.Item("aIva")) + If(IsDBNull(dr1.Item("aIep")), 0D, dr1.Item("aIep"))
                     Catch ex As Exception
                     End Try
                 Catch ex As Exception
@@ -610,6 +614,7 @@ Partial Public Class frmCom_ReimprimeFac
 
         Try
             'Consulta a la tabla 
+            cnnBDOpeCdxIns.ConnectionString = modstrcnnBDOpe
             strCdxIns = "SELECT * FROM vwMov WHERE aCve = " & PreparaStr(strClave)
 
             'Crear nuevo dataadapter y asignar propiedades
