@@ -16,6 +16,7 @@ Module sierra_maggs
     ''' the message of the most recent failed check.
     ''' </summary>
     Dim bolBDCheck As Boolean = False
+    Dim bdCheckConns As New System.Collections.Generic.HashSet(Of String)
     Dim BdMsgError As String
     Dim opeConnStr As String = modstrcnnBDOpe
 
@@ -217,6 +218,14 @@ Module sierra_maggs
             result.Mensaje = ex.Message
             result.Respuesta = "Error"
             WriteLog("ValidarProveedor Error: " & ex.Message)
+        Finally
+            If consultaProveedor IsNot Nothing Then
+                Try
+                    consultaProveedor.Close()
+                Catch
+                    consultaProveedor.Abort()
+                End Try
+            End If
         End Try
 
         Return result
@@ -266,6 +275,14 @@ Module sierra_maggs
             result.Respuesta = "Error de comunicacion al solicitar ID orden de compra a Milevex"
             result.IdOrdenCompra = ""
             WriteLog("EnviarOrdenCompra Error: " & ex.Message)
+        Finally
+            If nuevaOrdenCompra IsNot Nothing Then
+                Try
+                    nuevaOrdenCompra.Close()
+                Catch
+                    nuevaOrdenCompra.Abort()
+                End Try
+            End If
         End Try
 
         Return result
@@ -315,8 +332,8 @@ Module sierra_maggs
                         ' whether the database check passed (1), and so whether the service was
                         ' called at all, or failed (0).
                         .Parameters.Add("@OpeMaggsValidaPrv_Response_Status", SqlDbType.Int).Value = est
-                        .Parameters.Add("@OpeMaggsValidaPrv_Response_Respuesta", SqlDbType.VarChar).Value = mensaje
-                        .Parameters.Add("@OpeMaggsValidaPrv_Response_Mensaje", SqlDbType.VarChar).Value = respuesta
+                        .Parameters.Add("@OpeMaggsValidaPrv_Response_Respuesta", SqlDbType.VarChar).Value = respuesta
+                        .Parameters.Add("@OpeMaggsValidaPrv_Response_Mensaje", SqlDbType.VarChar).Value = mensaje
                         .Parameters.Add("@OpeMaggsValidaPrv_Suc", SqlDbType.VarChar).Value = suc
 
                     End With
@@ -477,10 +494,10 @@ Module sierra_maggs
         Dim cmd As SqlCommand
         Dim cnx As SqlConnection
 
-        ' Once any check has succeeded, this returns True for the rest of the process, whatever
-        ' opeConnStr now holds. A database reached after a successful check, such as the corporate
-        ' one, is then never inspected or prepared here.
-        If bolBDCheck Then
+        ' Once a check has succeeded for the connection string in opeConnStr, this returns True
+        ' for that connection string for the rest of the process. Any other database, such as the
+        ' corporate one, is inspected and prepared on its own first call.
+        If bolBDCheck AndAlso bdCheckConns.Contains(opeConnStr) Then
             Return True
         End If
 
@@ -620,11 +637,15 @@ vbTab & " [OpeMaggsValidaPrv_Response_Mensaje] [varchar](255) NULL," &
 
             RevisarBdOpe = True
             bolBDCheck = True
+            bdCheckConns.Add(opeConnStr)
 
         Catch ex As Exception
             WriteLog("RevisarBdOpe Error: " & ex.Message())
             RevisarBdOpe = False
             BdMsgError = ex.Message
+        Finally
+            If cmd IsNot Nothing Then cmd.Dispose()
+            If cnx IsNot Nothing Then cnx.Dispose()
         End Try
 
     End Function
