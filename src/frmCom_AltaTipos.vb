@@ -775,7 +775,9 @@ Public Class frmCom_AltaTipos
             Exit Sub
         Catch SqlEx As Exception
             MessageBox.Show(SqlEx.Message.ToString)
-        Finally : cmdNivInf.Dispose() : dapNivInf.Dispose() : darNivInf.Close() : cnnBDCnt2.Close() : cnnBDCnt2.Dispose()
+        Finally : cmdNivInf.Dispose() : dapNivInf.Dispose()
+            If darNivInf IsNot Nothing Then darNivInf.Close()
+            cnnBDCnt2.Close() : cnnBDCnt2.Dispose()
         End Try
     End Sub
     Private Sub Leer_NomCta()

@@ -257,7 +257,7 @@ Partial Public Class frmCom_ManParametros
             ' closed after a read.
             cmdOpe.Dispose()
             dapOpe.Dispose()
-            darOpe.Close()
+            If darOpe IsNot Nothing Then darOpe.Close()
 
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
