@@ -470,8 +470,7 @@ Partial Public Class frmCom_ManCtaIva
             Return
 
         Catch ex As Exception
-            MessageBox.Show("Error al actualizar datos:" & Err.Number & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Return
+            Throw New Exception("Error al actualizar datos:" & Err.Number & " " & Err.Description, ex)
 
         Finally
             cmdDatos.Dispose()
@@ -552,13 +551,11 @@ Partial Public Class frmCom_ManCtaIva
             dapOpe.UpdateCommand = New SqlClient.SqlCommand(strPrm, cnnBDOpe)
             strDatos = strPrm
             Actualiza_datos()
-            ' Actualiza_datos shows its own errors and does not rethrow, so this beep sounds
-            ' whether or not the row changed.
+            ' Actualiza_datos passes its errors on, so this beep sounds only when the row changed.
             Beep()
 
         Catch ex As System.Exception
-            MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Return
+            Throw
         Finally
             dapOpe.Dispose()
         End Try

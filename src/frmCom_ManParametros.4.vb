@@ -542,7 +542,8 @@ Partial Public Class frmCom_ManParametros
             End With
             cmdDatos.ExecuteNonQuery()
         Catch ex As Exception
-            MessageBox.Show("Error al actualizar datos: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ' Passed on, so the caller shows it, writes no audit entry and keeps the form open.
+            Throw New Exception("Error al actualizar datos: " & ex.Message, ex)
         Finally
             If cmdDatos IsNot Nothing Then
                 cmdDatos.Dispose()

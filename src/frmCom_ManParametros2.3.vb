@@ -396,9 +396,8 @@ Partial Public Class frmCom_ManParametros2
             cmdDatos.ExecuteNonQuery()
 
         Catch ex As Exception
-            ' Errors stop here. The method returns normally, so the caller cannot tell that the
-            ' update failed and gets no exception to handle.
-            System.Windows.Forms.MessageBox.Show("Error al actualizar datos:" & Err.Number & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ' Passed on, so the screen shows it, writes no audit entry and stays open.
+            Throw New Exception("Error al actualizar datos:" & Err.Number & " " & Err.Description, ex)
         Finally
             ' Cierra y libera objetos de conexion
             If cmdDatos IsNot Nothing Then

@@ -467,7 +467,7 @@ Partial Public Class frmCom_ManParametros2
             Exhibe_parametros()
             Beep()
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Stop)
+            Throw
         Finally
             ' dapOpe is disposed whether or not the update succeeded.
             dapOpe.Dispose()
