@@ -56,6 +56,7 @@ Partial Public Class frmCom_ManCtaIva
         Try
             frmBusqueda = New frmCom_CatCtaDesMay()
             frmBusqueda.ShowDialog()
+            frmBusqueda.Dispose()
 
             ' An empty key means nothing was picked, so the fields keep their values.
             If modClaveCnt = "" Then
@@ -115,6 +116,7 @@ Partial Public Class frmCom_ManCtaIva
         Try
             frmBusqueda = New frmCom_CatCtaDesMay()
             frmBusqueda.ShowDialog()
+            frmBusqueda.Dispose()
 
             If modClaveCnt = "" Then
                 Me.txtCc1x.Focus()
@@ -154,7 +156,7 @@ Partial Public Class frmCom_ManCtaIva
                 End Select
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub mnuConCatCta3_Click(sender As Object, e As EventArgs) Handles mnuConCatCta3.Click
@@ -163,6 +165,7 @@ Partial Public Class frmCom_ManCtaIva
         Try
             frmBusqueda = New frmCom_CatCtaDesMay()
             frmBusqueda.ShowDialog()
+            frmBusqueda.Dispose()
 
             If modClaveCnt = "" Then
                 Me.txtCc1y.Focus()
@@ -202,7 +205,7 @@ Partial Public Class frmCom_ManCtaIva
                 End Select
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

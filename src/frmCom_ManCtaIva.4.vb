@@ -189,8 +189,8 @@ Partial Public Class frmCom_ManCtaIva
                     strCtaContabAnt = strCtaContab
                     strCtaContab = Mid(strCtaContab, 1, 4)
                     Leer_CtaContab()
-                    ' Each level overwrites the label, so it ends up showing the deepest parent
-                    ' read, not the full account.
+                    ' Each level overwrites the label, and the final lookup below puts
+                    ' back the full account's own name when it exists.
                     lblDesc.Text = strDesc
                     strCtaContab = strCtaContabAnt
                     ' The child test matches keys one level deeper. For "1105 0001",
@@ -234,6 +234,7 @@ Partial Public Class frmCom_ManCtaIva
             ' This must run last. Each parent lookup above overwrites strDesc and bolExisteCnt, so
             ' only this call leaves them describing the full key.
             Leer_CtaContab()
+            If bolExisteCnt Then lblDesc.Text = strDesc
         Else
             txtCc1.Focus()
         End If

@@ -229,6 +229,7 @@ Partial Public Class frmCom_ManCtaIva
         Try
             Dim frmCatCta As New frmCom_CatCtaDesMay
             frmCatCta.ShowDialog()
+            frmCatCta.Dispose()
             ' An empty key means no account came back from the dialog; the boxes keep their old
             ' text.
             If modClaveCnt = "" Then
@@ -441,6 +442,7 @@ Partial Public Class frmCom_ManCtaIva
         Try
             Dim frmCatCta As New frmCom_CatCtaDesMay
             frmCatCta.ShowDialog()
+            frmCatCta.Dispose()
             If modClaveCnt = "" Then
                 txtCc1b.Focus()
                 Exit Sub
