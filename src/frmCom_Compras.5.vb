@@ -466,10 +466,12 @@ Partial Public Class frmCom_Compras
             If darIva.HasRows = True Then
                 If darIva.Read Then
                     Try
-                        ' If the rate is NULL, decPiv and lblIva keep their previous values.
+                        ' If the rate is NULL, decPiv is set to zero.
                         decPiv = darIva.GetDecimal(1)
                         lblIva.Text = Format((decPiv), "###0.0000")
                     Catch ex As Exception
+                        decPiv = 0
+                        lblIva.Text = Format((decPiv), "###0.0000")
                     End Try
                     Try
                         strDiot = darIva.GetString(2)
@@ -492,6 +494,7 @@ Partial Public Class frmCom_Compras
     End Sub
     Private Sub Leer_PorIva()
         Try
+            decPorIva = 0
 
 
             ' This uses its own connection because the caller still has a reader open on cnnBDOpe
@@ -610,7 +613,11 @@ Partial Public Class frmCom_Compras
         End Try
         If bolExistePrv Then
             Leer_Ciudad()
-            lblCiu.Text = lblCiu.Text.Trim & ", " & strEdo
+            If bolExisteCiu Then
+                lblCiu.Text = lblCiu.Text.Trim & ", " & strEdo
+            Else
+                lblCiu.Text = ""
+            End If
             modCiu = lblCiu.Text.Trim
             If Mid(modVecCom, 45, 1) = "1" Then
                 lblZn.Visible = True : lblZon.Visible = True : lblDescZon.Visible = True

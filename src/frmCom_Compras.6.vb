@@ -917,7 +917,7 @@ Partial Public Class frmCom_Compras
                 cnnBDOpeSel.Close()
                 cnnBDOpeSel.Dispose()
             End Try
-            If radD.Checked Then decFletes *= decTca
+            If Not radP.Checked Then decFletes *= decTca
         End If
         strCta = strCtaAlm : strNom = strNomAlm : decHab = 0
         decDeb = Importe(lblSub.Text) * decT + decDescuento - decFletes

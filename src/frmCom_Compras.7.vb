@@ -314,6 +314,7 @@ Sigue:
             Leer_Presupuesto()
             strClave = modClave
             Leer_CdxPre()
+            If bolErrPre Then Exit Sub
             ' The header is read first because it sets radD or radP from the document's currency,
             ' and the dollar conversion below depends on that choice.
             Registra_Cdx2()
@@ -446,6 +447,7 @@ Sigue:
                 End If
             End If
         Catch ex As Exception
+            bolErrPre = True
             MessageBox.Show(ex.Message.ToString)
         Finally
             dapCdxIns.Dispose()
