@@ -35,9 +35,12 @@ Partial Public Class frmCom_ManModCom
                     cmbTip.SelectedIndex = 0
                 End Try
 
-                ' There is no fallback here. A null in this column throws to the outer handler,
-                ' and every later field keeps its previous value.
-                lblPrv.Text = darDoc.GetString(5)
+                ' If this read fails, the label is cleared and the fields below are still read.
+                Try
+                    lblPrv.Text = darDoc.GetString(5)
+                Catch ex As Exception
+                    lblPrv.Text = ""
+                End Try
 
                 Try
                     txtPrv.Text = darDoc.GetString(3).Trim

@@ -174,7 +174,15 @@ Partial Public Class frmCom_ManModCom
     Private Sub Proceso_Registrar()
         Try
             decUni = CType(txtUni.Text, Decimal)
+            ErrorProv.SetError(txtUni, "")
         Catch ex As Exception
+            ' A blank cost is zero; any other unparseable cost is reported and the line is not recorded.
+            If txtUni.Text.Trim <> "" Then
+                Beep()
+                ErrorProv.SetError(txtUni, "Debe indicar un costo unitario válido.")
+                txtUni.Focus()
+                Exit Sub
+            End If
             decUni = 0
         End Try
         Tipo_de_Cambio()

@@ -581,7 +581,7 @@ Partial Public Class frmCom_ManModCom
                 ' Each line is added only to the first selector position flagged "1". For example,
                 ' with flags at 3 and 7, only decSel(3) grows.
                 For intKont = 1 To 100
-                    If Mid(strVecSel, intKont, 1) = "1" Then
+                    If bolExisteIns AndAlso Mid(strVecSel, intKont, 1) = "1" Then
                         decCan = davCdx.Item(grdCdx.CurrentRowIndex).Item("aCan")
                         decUni = davCdx.Item(grdCdx.CurrentRowIndex).Item("aUni")
                         decSel(intKont) += (decCan * decUni)
