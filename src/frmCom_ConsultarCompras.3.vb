@@ -302,7 +302,7 @@ Partial Public Class frmCom_ConsultarCompras
             Finally
                 cmdGpo.Dispose()
                 dapGpo.Dispose()
-                darGpo.Close()
+                If darGpo IsNot Nothing Then darGpo.Close()
             End Try
 
             Select Case intI

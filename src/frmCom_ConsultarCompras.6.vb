@@ -490,7 +490,7 @@ Siguiente2:
         Finally
             cmdIns.Dispose()
             dapIns.Dispose()
-            darIns.Close()
+            If darIns IsNot Nothing Then darIns.Close()
 
         End Try
 

@@ -422,9 +422,12 @@ Partial Public Class frmCom_ManBorFac
                     ' strCiu must be read before this call. Leer_Ciudad fills lblCiu and strEdo,
                     ' and the label then becomes "city, state".
                     Leer_Ciudad()
-                    ' If the city is not found, lblCiu and strEdo keep whatever they held from an
-                    ' earlier lookup.
-                    lblCiu.Text = lblCiu.Text.Trim & ", " & strEdo
+                    ' If the city is not found, lblCiu is cleared.
+                    If bolExisteCiu Then
+                        lblCiu.Text = lblCiu.Text.Trim & ", " & strEdo
+                    Else
+                        lblCiu.Text = ""
+                    End If
                     modCiu = lblCiu.Text.Trim
                     bolExistePrv = True
                 End If

@@ -291,6 +291,7 @@ Partial Public Class frmCom_ReimprimeFac
         bmp = qrCode.Write(str)
 
         bmp.Save(mPathBmp & "\" & mQrCodeJpg, System.Drawing.Imaging.ImageFormat.Png)
+        bmp.Dispose()
     End Sub
 
     ''' <summary>
@@ -395,7 +396,7 @@ Partial Public Class frmCom_ReimprimeFac
         Finally
             cmdProveedores.Dispose()
             dapProveedores.Dispose()
-            darProveedores.Close()
+            If darProveedores IsNot Nothing Then darProveedores.Close()
 
             cnnBDOpePrv.Close()
             cnnBDOpePrv.Dispose()
@@ -434,7 +435,7 @@ Partial Public Class frmCom_ReimprimeFac
         Finally
             cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
 
             cnnBDOpeDoc.Close()
             cnnBDOpeDoc.Dispose()
@@ -485,8 +486,8 @@ Partial Public Class frmCom_ReimprimeFac
 
         End Try
 
-        ' Runs whether or not the document insert succeeded.
-        Grabar_CdxCxpSvrCorp()
+        ' Runs only when the document insert succeeded.
+        If Not bolErrCnx Then Grabar_CdxCxpSvrCorp()
     End Sub
 
     ''' <summary>
