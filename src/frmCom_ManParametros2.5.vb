@@ -302,6 +302,8 @@ Partial Public Class frmCom_ManParametros2
         ' also apply while the form loads.
         If chkTabApl.Checked Then
             chkTabApl3.Checked = False
+        Else
+            chkTabApl2.Checked = False
         End If
     End Sub
 
