@@ -126,6 +126,24 @@ Public Class ComprasTests
         Assert.Single(Bitacora(), Function(b) b.StartsWith("A Alta: Compra A-100, ") And b.EndsWith(", 00001 PROVEEDOR UNO, póliza PC01000001"))
     End Sub
 
+    ''' <summary>Con unitario con impuestos, un descuento en porcentaje se aplica a la base sin iva: 116 con 10 % da 90.</summary>
+    <Fact>
+    Public Sub Unitario_con_impuestos_y_descuento_en_porcentaje_da_la_base_descontada()
+        Sembrar(3)
+        Dim d As New Dialogos
+        Using f As New frmCom_Compras
+            d.Ejecutar(Sub()
+                           f.Show()
+                           Encabezado(f, "A-101", "00001")
+                           f.chkSinTax.Checked = True
+                           f.txtDsc.Text = "10" : Enter(f, "txtDsc_KeyDown", f.txtDsc)
+                           Renglon(f, "100002", "2", "116")
+                           Assert.Equal({"100002 2 90 180"}, Rejilla(f.grdCdx, "aIns", "aCan", "aUni", "aExt"))
+                       End Sub)
+        End Using
+        Assert.Empty(d.Mensajes)
+    End Sub
+
     <Fact>
     Public Sub Rechaza_factura_repetida_proveedor_o_almacen_inexistente_cantidad_en_cero_mes_auditado_y_poliza_con_cuenta_inexistente()
         Sembrar()

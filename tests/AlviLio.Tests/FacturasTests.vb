@@ -142,6 +142,22 @@ Public Class FacturasTests
         Assert.Equal("145.00 154.67 1,382.33", vista)
     End Sub
 
+    ''' <summary>Una compra sin ieps grabado (NULL) suma su total con subtotal e iva.</summary>
+    <Fact>
+    Public Sub Consultar_compra_sin_ieps_da_su_total()
+        Servidor.Reiniciar()
+        Compra()
+        Servidor.Ejecutar("BDOpe", "UPDATE OpeDoc SET OpeDoc_Ies = NULL")
+        modVecCom = Vector()
+        Dim total As String = Nothing
+        Dim d As New Dialogos
+        Consultar(d, Sub(f)
+                         f.CalcularToolStripButton1.PerformClick()
+                         total = CDec(CType(f.grdDoc.DataSource, DataView)(0)("aTot")).ToString("0.00")
+                     End Sub)
+        Assert.Equal("1160.00", total)
+    End Sub
+
     <Fact>
     Public Sub Importar_pide_la_base_de_origen_lista_sus_compras_y_las_entrega_en_mdavFacs()
         Servidor.Reiniciar()

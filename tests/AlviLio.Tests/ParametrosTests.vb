@@ -150,6 +150,28 @@ Public Class ParametrosTests
         Assert.Empty(d.Mensajes)
     End Sub
 
+    ''' <summary>Una cuenta elegida del catálogo se graba con su propio nombre, no con el de su cuenta de mayor.</summary>
+    <Fact>
+    Public Sub Clasificacion_contable_con_la_cuenta_del_catalogo_graba_su_nombre()
+        Servidor.Reiniciar()
+        Cuenta("5105", "COMPRAS") : Cuenta("5105 0001", "COMPRAS NACIONALES")
+        Dim d As New Dialogos
+        d.Al(Of frmCom_CatCtaDesMay)(Sub(p)
+                                         p.txtBuscar.Text = "5105 0001"
+                                         p.btnAceptar.PerformClick()
+                                     End Sub)
+        Using f As New frmCom_AltaTipos
+            d.Ejecutar(Sub()
+                           f.Show()
+                           f.txtCve.Text = "1" : f.txtDesc.Text = "NACIONALES"
+                           f.ConsultarCatalogoDeCuentasToolStripMenuItem.PerformClick()
+                           f.GuardarToolStripButton.PerformClick()
+                       End Sub)
+        End Using
+        Assert.Equal("COMPRAS NACIONALES", Servidor.Leer("BDOpe", "SELECT OpeTip_CtaDes FROM OpeTip WHERE OpeTip_Cve = '1'").Rows(0)(0).ToString)
+        Assert.Empty(d.Mensajes)
+    End Sub
+
     ''' <summary>
     ''' Una cuenta que no está en el catálogo se rechaza al teclearla (cuentas de IVA y clasificación), y
     ''' una cuenta con subcuentas no se graba: la forma sigue abierta y OpePrm queda como estaba.
