@@ -1,7 +1,7 @@
 Imports CrystalDecisions.CrystalReports.Engine
 
 ''' <summary>
-''' Issue 7: catálogos de insumos, selecciones y grupos para póliza, agrupaciones y tabla para la
+''' Catálogos de insumos, selecciones y grupos para póliza, agrupaciones y tabla para la
 ''' aplicación contable, abiertos como los abre el menú (sin variables previas salvo modAc).
 ''' </summary>
 Public Class CatalogosInsumosTests

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports CrystalDecisions.CrystalReports.Engine
 
 ''' <summary>
-''' Issue 6: altas de proveedores, almacenes, ciudades, tablas de iva, grupos y zonas, abiertas como
+''' Altas de proveedores, almacenes, ciudades, tablas de iva, grupos y zonas, abiertas como
 ''' las abre el menú (New y ShowDialog, sin variables previas). Lo grabado se lee de vuelta por
 ''' posición, como lo leen las compras, frmCom_ManDatGrl y frmCom_ManModCom.
 ''' </summary>

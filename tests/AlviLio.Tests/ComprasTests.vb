@@ -2,7 +2,7 @@ Imports System.Globalization
 Imports CrystalDecisions.CrystalReports.Engine
 
 ''' <summary>
-''' Issue 12: Altas > Compras (frmCom_Compras), abierta como la abre el menú: se captura la factura
+''' Altas > Compras (frmCom_Compras), abierta como la abre el menú: se captura la factura
 ''' (encabezado, renglones por tipo y clave de insumo), se calculan sus totales y su póliza, se graba
 ''' (OpeDoc, OpeMov, OpeMov2, costo en OpeIns, póliza en BDCnt, documento en BDCxp, bitácora), se
 ''' reciben órdenes, remisiones y agrupaciones, se importan facturas de otra base y se imprime.

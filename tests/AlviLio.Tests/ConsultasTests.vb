@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports CrystalDecisions.CrystalReports.Engine
 
 ''' <summary>
-''' Issue 8: consultas y selectores de catálogos. Como selector (modStaRep = 0) dejan la clave en la
+''' Consultas y selectores de catálogos. Como selector (modStaRep = 0) dejan la clave en la
 ''' variable que lee quien llama; como consulta (modStaRep = 1, Reportes > Catálogos) imprimen los
 ''' renglones que muestran.
 ''' </summary>

@@ -1,7 +1,7 @@
 Imports CrystalDecisions.CrystalReports.Engine
 
 ''' <summary>
-''' Issue 14: borrar (frmCom_ManBorFac), consultar y reimprimir (frmCom_ReimprimeFac) e importar
+''' Borrar (frmCom_ManBorFac), consultar y reimprimir (frmCom_ReimprimeFac) e importar
 ''' (frmCom_ImportarFacturas desde frmCom_Compras) compras. La compra C00001A1 de enero 2024 queda como la
 ''' graba frmCom_Compras: 10 tornillos a 100 más iva 16%, su póliza 0301000001 en BDCnt, su documento por
 ''' pagar en BDCxp y su renglón de la DIOT en BDDot.

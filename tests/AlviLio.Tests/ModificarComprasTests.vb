@@ -1,7 +1,7 @@
 Imports CrystalDecisions.CrystalReports.Engine
 
 ''' <summary>
-''' Issue 13: Mantenimiento > Modificar > Facturas de compra (frmCom_ManModCom). La compra 000001A1 de enero
+''' Mantenimiento > Modificar > Facturas de compra (frmCom_ManModCom). La compra 000001A1 de enero
 ''' 2024 está como la graba frmCom_Compras: 10 tornillos a 100 más iva 16% a crédito, con su póliza
 ''' 0301000001 (inventario 1150, iva 1190, proveedor 2100) en BDCnt, su documento por pagar en BDCxp y su
 ''' renglón de la DIOT en BDDot. Los parámetros de Module1 quedan como los deja Leer_Parametros.

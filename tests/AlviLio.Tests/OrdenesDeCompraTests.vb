@@ -1,7 +1,7 @@
 Imports CrystalDecisions.CrystalReports.Engine
 
 ''' <summary>
-''' Issue 10: órdenes de compra. Se capturan (frmCom_OrdenesDeCompra: OpeOco y OpeMoc), se consultan e
+''' Órdenes de compra. Se capturan (frmCom_OrdenesDeCompra: OpeOco y OpeMoc), se consultan e
 ''' imprimen (frmCom_ConsultarOrdCom), se eligen y reciben en frmCom_Compras (sus renglones pendientes
 ''' por vwMoc), se modifican (frmCom_ManModOrdCom) y se borran (frmCom_ManBorOrdCom), como las abre el menú.
 ''' </summary>

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Issue 16: pantallas de parámetros y mantenimiento, abiertas como las abre el menú. Lo grabado se lee
+''' Pantallas de parámetros y mantenimiento, abiertas como las abre el menú. Lo grabado se lee
 ''' de vuelta en OpePrm por posición, en los ordinales que lee frmCom_MenuPrincipal.Leer_Parametros
 ''' (la compra toma de ahí modVecCom, las tasas, el periodo y las cuentas de la póliza).
 ''' </summary>

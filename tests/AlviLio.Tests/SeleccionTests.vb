@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Issue 9: selectores que abren las compras, los parámetros, los tipos y las altas con cuenta
+''' Selectores que abren las compras, los parámetros, los tipos y las altas con cuenta
 ''' contable (New y ShowDialog). Cada uno deja en Module1 lo que lee quien lo abrió.
 ''' </summary>
 Public Class SeleccionTests

@@ -1,7 +1,7 @@
 Imports CrystalDecisions.CrystalReports.Engine
 
 ''' <summary>
-''' Issue 11: acerca de, bitácora de seguridad, auditorías COM-CXP y COM-CNT, asignación de grupos y
+''' Acerca de, bitácora de seguridad, auditorías COM-CXP y COM-CNT, asignación de grupos y
 ''' selecciones a insumos y compras anuales mes por mes.
 ''' </summary>
 Public Class SistemaTests
