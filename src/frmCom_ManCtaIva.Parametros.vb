@@ -557,8 +557,6 @@ Partial Public Class frmCom_ManCtaIva
             ' Actualiza_datos passes its errors on, so this beep sounds only when the row changed.
             Beep()
 
-        Catch ex As System.Exception
-            Throw
         Finally
             dapOpe.Dispose()
         End Try

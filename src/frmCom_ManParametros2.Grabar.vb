@@ -466,8 +466,6 @@ Partial Public Class frmCom_ManParametros2
             Actualiza_datos()
             Exhibe_parametros()
             Beep()
-        Catch ex As Exception
-            Throw
         Finally
             ' dapOpe is disposed whether or not the update succeeded.
             dapOpe.Dispose()

@@ -117,8 +117,6 @@ Public Class frmCom_ManPeriodo
             Actualiza_datos(New SqlParameter("@Per", CStr(cmbMes.SelectedIndex + 1)), New SqlParameter("@Cve", strClave.Trim))
             Beep()
 
-        Catch ex As Exception
-            Throw
         Finally
             dapOpe.Dispose()
         End Try

@@ -158,8 +158,6 @@ Public Class frmCom_Parametros
             ' Redisplays from modVecCom, which already holds the new flag.
             Exhibe_parametros()
             Beep()
-        Catch exError As Exception
-            Throw
         Finally
             dapOpe.Dispose()
         End Try
