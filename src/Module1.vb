@@ -538,8 +538,8 @@ Module Module1
     Public mSvr As String = "svrcorp.example"
 
     ''' <summary>
-    ''' This path ends in a backslash, so the QR file names below append directly. For example,
-    ''' mPathBmp &amp; mQrCodeBmp gives "C:\SierraDocs\BitMaps\QRCode.bmp".
+    ''' The QR image is written and read at mPathBmp &amp; "\" &amp; mQrCodeJpg, the same file whether or
+    ''' not the path ends in a backslash: "C:\SierraDocs\BitMaps\QRCode.jpg" for this one.
     ''' </summary>
     Public mPathBmp As String = "C:\SierraDocs\BitMaps\"
     Public mQrCodeTxt As String = "QRCode.txt"

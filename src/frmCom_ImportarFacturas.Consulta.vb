@@ -181,8 +181,8 @@ Partial Public Class frmCom_ImportarFacturas
         Try
             ' When the QR file is absent, the default image is loaded instead, so the row still
             ' receives an image.
-            If IO.File.Exists(mPathBmp & mQrCodeJpg) Then
-                fs = New FileStream(mPathBmp & mQrCodeJpg, FileMode.Open)
+            If IO.File.Exists(mPathBmp & "\" & mQrCodeJpg) Then
+                fs = New FileStream(mPathBmp & "\" & mQrCodeJpg, FileMode.Open)
             Else
                 fs = New FileStream("C:\SierraDocs\Imag\sierra1x.png", FileMode.Open)
             End If

@@ -328,8 +328,8 @@ Partial Public Class frmCom_ReimprimeFac
     Private Sub Carga_Imagen()
         Try
 
-            If File.Exists(mPathBmp & mQrCodeJpg) Then
-                fs = New FileStream(mPathBmp & mQrCodeJpg, FileMode.Open)    'pathbmp
+            If File.Exists(mPathBmp & "\" & mQrCodeJpg) Then
+                fs = New FileStream(mPathBmp & "\" & mQrCodeJpg, FileMode.Open)    'pathbmp
             Else
                 fs = New FileStream("C:\SierraDocs\Imag\sierra1x.png", FileMode.Open)
             End If
